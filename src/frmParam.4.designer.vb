@@ -1,0 +1,55 @@
+Partial Class frmParam
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chkPot3mLIMON As System.Windows.Forms.CheckBox
+    Friend WithEvents cbMailleBaseLIMON As System.Windows.Forms.ComboBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents cbPlateauxLIMON As System.Windows.Forms.ComboBox
+    Friend WithEvents cbModeleLIMON As System.Windows.Forms.ComboBox
+    Friend WithEvents chkCotesModeleTESCALU As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAfficheCotesLIMON As System.Windows.Forms.CheckBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents btnUncheckCotesSA As System.Windows.Forms.Button
+    Friend WithEvents FichierToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NouveauToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OuvrirToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EnregistrerToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EnregistrersousToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ImprimerToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AperçuavantimpressionToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents QuitterToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditionToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnnulerToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RétablirToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CouperToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopierToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CollerToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SélectionnertoutToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OutilsToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PersonnaliserToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AideToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SommaireToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IndexToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RechercherToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ÀproposdeToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModèleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MiseÀJourBibliothèqueToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ParamètresParDéfautToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RéférencesClientToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImporterToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExporterToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EffacerToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VueToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FaceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CôtéToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DessusToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DInitialeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
