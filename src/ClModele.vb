@@ -463,6 +463,13 @@ Public Class ClModele
     ''' <summary>
     ''' Length is in three-digit centimetres, e.g. 2.0 m AXEE gives "HMPLIM200AX". SANS returns "".
     ''' </summary>
+    ''' <summary>
+    ''' Plinthe d'angle de la porte du dernier palier : elle court du poteau au montant GC, comme
+    ''' les deux traverses HMTRA075 posées au-dessus, d'où une plinthe axée de 0m75.
+    ''' </summary>
+    Public Function GetRefPlc4(pLargeurTour As Double, pLargeur As Double) As String
+        Return GetRefPlinthe(eTypePlinthe.AXEE, 0.75)
+    End Function
     Public Function GetRefPlinthe(pTypePlinthe As eTypePlinthe, pLongueur As Double)
 
 

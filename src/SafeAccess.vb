@@ -7,7 +7,7 @@ Imports VectorDraw.Professional.vdObjects
 Imports VectorDraw.Professional.Geometry
 Imports VectorDraw.Professional
 Imports System
-Module SafeAccess
+Module SafeAccessModele
 
     Private oCurrentDocument As clDocDessin
     ''' <summary>

@@ -23,7 +23,7 @@ Public Class clConsole
             For Each newMaille As clMaille In Facade.Mailles
                 ' A post is set on the bracket only for the bay at PosX 0, or on every bay when
                 ' inner safety is on.
-                FlagPoteau = newMaille.PosX = 0 Or facade.GetStructureFacade().myStructure.GetTypeSecuInt <> eTypeSecuInt.SANS_SECU_INT
+                FlagPoteau = newMaille.PosX = 0 Or facade.GetStructureFacade().myStructure.GetTypeSecuInt <> ClModele.eTypeGC.Sans
                 PlaceConsole(newMaille.PosX, FlagPoteau)
                 PlaceSecuInt(newMaille.PosX, newMaille.Longueur)
                 PlacePlateau(newMaille.PosX, newMaille.Longueur)
@@ -51,7 +51,7 @@ Public Class clConsole
         ' The bottom rail is always placed. Rails at 0.5 and 1 and the inner toe board are added
         ' only when inner safety is on.
         myDoc.InsereBlock(myModele.GetRefLisse(pLongueur, False), pPosX, vConsole.Largeur, vNiveau.PosZ, 0, -1, 0, $"CON{vNiveau.PosZ.ToString("000")}", Selection, Nothing)
-        If Facade.GetStructureFacade.myStructure.GetTypeSecuInt <> eTypeSecuInt.SANS_SECU_INT Then
+        If Facade.GetStructureFacade.myStructure.GetTypeSecuInt <> ClModele.eTypeGC.Sans Then
             myDoc.InsereBlock(myModele.GetRefLisse(pLongueur, False), pPosX, vConsole.Largeur, vNiveau.PosZ + 0.5, 0, -1, 0, "ESSAI", Selection, Nothing)
             myDoc.InsereBlock(myModele.GetRefLisse(pLongueur, False), pPosX, vConsole.Largeur, vNiveau.PosZ + 1, 0, -1, 0, "ESSAI", Selection, Nothing)
             myDoc.InsereBlock(myModele.GetRefPlinthe(myModele.TypePlintheint, pLongueur), pPosX, vConsole.Largeur, vNiveau.PosZ, 0, -1, 0, "ESSAI", Selection, Nothing)

@@ -363,7 +363,7 @@ Public Class clDocDessin
 
 #Region "Insertion des blocks"
 
-    Public Sub InsereBlock(pReference As String, pPosX As Double, pPosY As Double, pPosZ As Double, pVecX As Double, pVecY As Double, pVecZ As Double, pLabel As String, pSelection As vdSelection, Optional pColor As Object = Nothing)
+    Public Sub InsereBlock(pReference As String, pPosX As Double, pPosY As Double, pPosZ As Double, pVecX As Double, pVecY As Double, pVecZ As Double, Optional pLabel As String = "", Optional pSelection As vdSelection = Nothing, Optional pColor As Object = Nothing)
 
         ' An empty reference inserts nothing and shows no message.
         If pReference = "" Then Exit Sub

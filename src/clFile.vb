@@ -53,7 +53,7 @@ Public Class clFile
 
         'Création du départ
         vDepart = myModele.GetRefPoteauDep(PosY <> 0 Or (PosY = 0 And PosX = 0) Or (PosY = 0 And PosX = Facade.GetStructureFacade.Longueur) Or
-                                           Facade.GetStructureFacade.myStructure.GetTypeSecuInt <> eTypeSecuInt.SANS_SECU_INT, Facade.GetStructureFacade.chkPot3m.Checked, 0)
+                                           Facade.GetStructureFacade.myStructure.GetTypeSecuInt <> ClModele.eTypeGC.Sans, Facade.GetStructureFacade.chkPot3m.Checked, 0)
 
 
         ' After "HMEMB", vDecZ becomes 0.035 and lifts every later element. It is a field that
@@ -63,7 +63,7 @@ Public Class clFile
             If RefPot = "HMEMB" Then
                 vDecZ = 0.035
             Else
-                If myModele.Modele <> eModele.HoMeNET Then InsertElement("OECGOUP8S", PosX, PosY, CurrentHeight + vDecZ, 0, -1, 0, NomModule)
+                InsertElement("OECGOUP8S", PosX, PosY, CurrentHeight + vDecZ, 0, -1, 0, NomModule)
             End If
         Next
 

@@ -31,7 +31,7 @@ Public Class clFileDevis
             If myDocDessin.typeStructure = clDocDessin.eTypeStructure.Facade Then
                 myWriter.WriteLine($"<structure:{myDocDessin.typeStructure}|configuration:{myDocDessin.GetStructureHM.ConfigStructure}>")
             Else
-                myWriter.WriteLine("<structure:{0}|configuration:{1}", TypeStructure, "N/A")
+                myWriter.WriteLine("<structure:{0}|configuration:{1}", CInt(TypeStructure), "N/A")
             End If
         End If
 

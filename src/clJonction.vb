@@ -34,15 +34,15 @@ Public Class clJonction
                 If IsNothing(MailleAvant) Then MailleAvantNothing = True
                 If IsNothing(MailleApres) Then MailleApresNothing = True
                 ' A rail is reinforced only when the reinforced-width option is on: every full
-                ' level, and any non-cladding level beside an access bay.
-                If MailleAvantNothing AndAlso ((lNiveau.TypeNiveau <> clNiveau.eTypeNiveau.Bardage And pMailleApres.TypeMaille = clMaille.eTypeMaille.Accès) Or (lNiveau.TypeNiveau = clNiveau.eTypeNiveau.Complet)) Then
+                ' level, and any level beside an access bay.
+                If MailleAvantNothing AndAlso ((pMailleApres.TypeMaille = clMaille.eTypeMaille.Accès) Or (lNiveau.TypeNiveau = clNiveau.eTypeNiveau.Complet)) Then
                     Renfort = True
                 End If
-                If MailleApresNothing AndAlso ((lNiveau.TypeNiveau <> clNiveau.eTypeNiveau.Bardage And pMailleAvant.TypeMaille = clMaille.eTypeMaille.Accès) Or (lNiveau.TypeNiveau = clNiveau.eTypeNiveau.Complet)) Then
+                If MailleApresNothing AndAlso ((pMailleAvant.TypeMaille = clMaille.eTypeMaille.Accès) Or (lNiveau.TypeNiveau = clNiveau.eTypeNiveau.Complet)) Then
                     Renfort = True
                 End If
                 If (Not MailleAvantNothing And Not MailleApresNothing) AndAlso
-                    (lNiveau.TypeNiveau = clNiveau.eTypeNiveau.Complet Or (lNiveau.TypeNiveau <> clNiveau.eTypeNiveau.Bardage And
+                    (lNiveau.TypeNiveau = clNiveau.eTypeNiveau.Complet Or (
                     (pMailleAvant.TypeMaille = clMaille.eTypeMaille.Accès Or pMailleApres.TypeMaille = clMaille.eTypeMaille.Accès))) Then
                     Renfort = True
                 End If
@@ -188,7 +188,7 @@ Public Class clJonction
         ' total height. Otherwise it stops at floor height.
         If myModele.Modele = ClModele.eModele.MultiFACADE And PosX > 0.0 And PosX < Facade.GetStructureFacade.Longueur Then
             files.Add(New clFile(Facade, "FILE_INT", PosX, 0, 0, vHauteurTotale, vAbout))
-        ElseIf IsNothing(MailleAvant) Or IsNothing(MailleApres) Or Facade.GetStructureFacade.myStructure.GetTypeSecuInt <> TypeSecours.SANS_SECOURS _
+        ElseIf IsNothing(MailleAvant) Or IsNothing(MailleApres) Or Facade.GetStructureFacade.myStructure.GetTypeSecuInt <> ClModele.eTypeGC.Sans _
             And Facade.Niveaux(Facade.Niveaux.GetLastRow(DataGridViewElementStates.None)).Cells("Console").Value = "" Then
             files.Add(New clFile(Facade, "FILE_INT", PosX, 0, 0, vHauteurTotale, vAbout))
         Else

@@ -639,12 +639,12 @@ Public Class clMiseenplan
             Select Case modele
 
 
-                Case ClModele.eModele.AlbeNex1000, ClModele.eModele.AlbeNex1000SL
+                Case ClModele.eModele.MultiRETO, ClModele.eModele.MultiRETO_EMB
                     ' Logos are loaded from the user's TEMP folder under lib\images. The product
                     ' logo at (12, 14) depends on the model, and the general logo at (12, 22) is
                     ' always added.
                     InsereImage("LogoMR", My.Application.GetEnvironmentVariable("TEMP") & "\lib\images\AlbeNex.png", vLay, New gPoint(12, 14, 0), 40, 0)
-                Case ClModele.eModele.MultiSYSTEM, ClModele.eModele.MultiSystemLight
+                Case ClModele.eModele.MultiSYSTEM, ClModele.eModele.MultiFACADE
                     InsereImage("LogoMS", My.Application.GetEnvironmentVariable("TEMP") & "\lib\images\MultiSystem.png", vLay, New gPoint(12, 14, 0), 40, 0)
 
             End Select

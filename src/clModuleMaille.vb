@@ -268,7 +268,7 @@ Friend Class clModuleMaille
 
         'Plinthe EXT 
 
-        If Not (MyBase.Maille.Longueur < 1.5 And MyBase.myModele.TypeGCEXT = ClModele.eTypeGC.MDS2) And Not (MyBase.Maille.TypeMaille = clMaille.eTypeMaille.Travail And MyBase.Niveau.TypeNiveau <> 0) Then
+        If Not (Me.Maille.Longueur < 1.5 And MyBase.myModele.TypeGCEXT = ClModele.eTypeGC.MDS2) And Not (Me.Maille.TypeMaille = clMaille.eTypeMaille.Travail And Me.Niveau.TypeNiveau <> 0) Then
             Me.InsertElement(Me.myModele.GetRefPlinthe(Me.myModele.TypePlintheExt, Me.vMaille.Longueur), MyBase.PosX, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur, MyBase.PosZ, 0, -1, 0, "LE1" & Format(Me.vMaille.Index, "000") & Format(Me.vNiveau.IndexNiveau, "000"))
         End If
 
@@ -342,7 +342,7 @@ Friend Class clModuleMaille
             End Select
 
             'Plinthe Interieure
-            If Not (MyBase.Maille.Longueur < 1.5 And MyBase.myModele.TypeGCEXT = ClModele.eTypeGC.MDS2) And MyBase.myModele.TypeGCInt <> ClModele.eTypeGC.Sans Then
+            If Not (Me.Maille.Longueur < 1.5 And MyBase.myModele.TypeGCEXT = ClModele.eTypeGC.MDS2) And MyBase.myModele.TypeGCInt <> ClModele.eTypeGC.Sans Then
                 Me.InsertElement(Me.myModele.GetRefPlinthe(Me.myModele.TypePlintheExt, Me.vMaille.Longueur - retrait), MyBase.PosX, MyBase.PosY, MyBase.PosZ, 0, -1, 0, "LE1" & Format(Me.vMaille.Index, "000") & Format(Me.vNiveau.IndexNiveau, "000"))
             End If
 
@@ -358,8 +358,8 @@ Friend Class clModuleMaille
         Dim Hauteur As Double = 0
         ' plateaux ---------------------------------------------------------------------------------------
         If Me.Maille.TypeMaille = clMaille.eTypeMaille.Travail And Me.Niveau.TypeNiveau = clNiveau.eTypeNiveau.Complet _
-        Or Maille.TypeMaille = clMaille.eTypeMaille.Accès And MyBase.Niveau.PosZ = 0 And vNiveau.Hauteur >= 2 _
-        Or Niveau.TypeNiveau = clNiveau.eTypeNiveau.Complet And MyBase.Niveau.PosZ < 2 And vNiveau.Hauteur >= 2 Then
+        Or Maille.TypeMaille = clMaille.eTypeMaille.Accès And Me.Niveau.PosZ = 0 And vNiveau.Hauteur >= 2 _
+        Or Niveau.TypeNiveau = clNiveau.eTypeNiveau.Complet And Me.Niveau.PosZ < 2 And vNiveau.Hauteur >= 2 Then
 
             ' Hauteur starts at 0 and is read after the call, so the plank width comes back from
             ' GetRefPlateau. Each plank is laid from the outer face inward, and Largeur shrinks by
@@ -386,7 +386,7 @@ Friend Class clModuleMaille
 
             ' On odd level indexes the deck is mirrored about the bay's midpoint, so consecutive
             ' levels alternate sides.
-            If MyBase.Niveau.IndexNiveau Mod 2 <> 0 Then
+            If Me.Niveau.IndexNiveau Mod 2 <> 0 Then
                 MyBase.myDoc.MirrorLastElement(MyBase.PosX + Me.Maille.Longueur / 2, MyBase.PosY, MyBase.PosZ, "Y", "no", MyBase.Selection)
             End If
 
@@ -397,7 +397,7 @@ Friend Class clModuleMaille
             ' wide.
             If Me.Maille.Longueur <= 2 And Hauteur >= 0.6 Then
                 MyBase.InsertElement("HMPLALECHELLE", MyBase.PosX, MyBase.PosY - Largeur, MyBase.PosZ, 0, -1, 0, "PA1" + Format(Me.vMaille.Index, "000") + Format(Me.vNiveau.IndexNiveau, "000"))
-                If MyBase.Niveau.IndexNiveau Mod 2 <> 0 Then
+                If Me.Niveau.IndexNiveau Mod 2 <> 0 Then
                     MyBase.myDoc.MirrorLastElement(MyBase.PosX + Me.Maille.Longueur / 2, MyBase.PosY, MyBase.PosZ, "Y", "no", MyBase.Selection)
                 End If
             End If
@@ -416,7 +416,7 @@ Friend Class clModuleMaille
         ' lisses --- (pied)
         ' --------------------
 
-        If Me.Facade.GetStructureFacade.LissesPied Or MyBase.Maille.Diago Or MyBase.Maille.TypeMaille = clMaille.eTypeMaille.Accès Then
+        If Me.Facade.GetStructureFacade.LissesPied Or Me.Maille.Diago Or Me.Maille.TypeMaille = clMaille.eTypeMaille.Accès Then
             Me.InsertElement(Me.myModele.GetRefLisse(Me.vMaille.Longueur, False), MyBase.PosX, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur, MyBase.PosZ, 0, -1, 0, "LE1" & Format(Me.vMaille.Index, "000") & Format(Me.vNiveau.IndexNiveau, "000"))
             ' At ground level, the inner foot rail is left out on the last bay shorter than 1.5 of
             ' a non-straight structure, except on S3.
@@ -431,9 +431,9 @@ Friend Class clModuleMaille
     Private Sub AjouteDiagos()
 
         '''' ============================ DIAGONALES =====================================
-        If MyBase.Maille.Diago And Me.Niveau.PosZ < Me.Facade.GetStructureFacade.HauteurPlancher Then
-            Me.InsertElement(Me.myModele.GetRefDiagoH(MyBase.Maille.Longueur, 2), MyBase.PosX, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur - 0.05, MyBase.PosZ, 0, -1, 0, "DIA" & Format(Me.vMaille.Index, "000") & Format(Me.vNiveau.IndexNiveau, "000"))
-            If MyBase.Maille.DiagoSens2 Then Me.myDoc.MirrorLastElement(MyBase.PosX + Me.Maille.Longueur / 2, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur - 0.05, MyBase.PosZ, "Y", "no", MyBase.Selection)
+        If Me.Maille.Diago And Me.Niveau.PosZ < Me.Facade.GetStructureFacade.HauteurPlancher Then
+            Me.InsertElement(Me.myModele.GetRefDiagoH(Me.Maille.Longueur, 2), MyBase.PosX, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur - 0.05, MyBase.PosZ, 0, -1, 0, "DIA" & Format(Me.vMaille.Index, "000") & Format(Me.vNiveau.IndexNiveau, "000"))
+            If Me.Maille.DiagoSens2 Then Me.myDoc.MirrorLastElement(MyBase.PosX + Me.Maille.Longueur / 2, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur - 0.05, MyBase.PosZ, "Y", "no", MyBase.Selection)
 
             ' When the structure has an inner safety guard, the diagonal is mirrored about Z and
             ' then about Y, at PosZ + 1.
@@ -453,8 +453,8 @@ Friend Class clModuleMaille
     Private Sub AjouteCotes()
 
         Using Pt1 As New gPoint(MyBase.PosX, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur, 0)
-            Using Pt2 As New gPoint(MyBase.PosX + MyBase.Maille.Longueur, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur, 0)
-                Using Pt3 As New gPoint(MyBase.PosX + MyBase.Maille.Longueur, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur, -0.5)
+            Using Pt2 As New gPoint(MyBase.PosX + Me.Maille.Longueur, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur, 0)
+                Using Pt3 As New gPoint(MyBase.PosX + Me.Maille.Longueur, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur, -0.5)
                     Me.myDoc.PlaceCote(Pt1, Pt2, Pt3, 90, "ZX", MyBase.Selection, "", 0.3)
                 End Using
             End Using

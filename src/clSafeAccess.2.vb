@@ -52,6 +52,12 @@ Public MustInherit Class clModuleSA
         SA.Document.InsereBlock(RefEcrou, pPosX, pPosY, pPosZ + DecPoteaux, pVecX, pVecY, pVecZ, pLabel, Selection)
     End Sub
 
+    Public Sub DeplaceRelatif(DeltaX As Double, DeltaY As Double, DeltaZ As Double)
+        Dim PtOrigine As New gPoint(PosX, PosY, PosZ)
+        Dim PtDestination As New gPoint(PosX + DeltaX, PosY + DeltaY, PosZ + DeltaZ)
+        SA.CurrentDoc.CommandAction.CmdMove(Selection, PtOrigine, PtDestination)
+    End Sub
+
 
 End Class
 Public Class clKitEmov

@@ -415,7 +415,7 @@ Public Class clTESCALU
                 ' height. vDecZ is a field, so the offset also applies to all the uprights below.
                 If ref = "HMEMB" Then
                     vDecZ = 0.035
-                ElseIf myModele.Modele <> ClModele.eModele.Multi2000 Then
+                Else
                     InsertElement("OECGOUP8S", PosX, PosY, ZActuel + vDecZ, 0, -1, 0, NomModule)
                 End If
             Next
@@ -423,20 +423,20 @@ Public Class clTESCALU
 
             Do While pHauteurFile - ZActuel > 0
                 If pHauteurFile - ZActuel >= 2 Then
-                    InsertElement(myModele.GetRefMont(2, 0.7), PosX, PosY, ZActuel + vDecZ, 0, -1, 0, NomModule)
+                    InsertElement(myModele.GetRefPoteau(2, 0.7), PosX, PosY, ZActuel + vDecZ, 0, -1, 0, NomModule)
                     ' In the uprights, only MultiSYSTEM gets an OECGOUP8S on each one.
                     If myModele.Modele = ClModele.eModele.MultiSYSTEM Then
                         InsertElement("OECGOUP8S", PosX, PosY, ZActuel + vDecZ, 0, -1, 0, NomModule)
                     End If
                     ZActuel += 2
                 ElseIf pHauteurFile - ZActuel >= 1 Then
-                    InsertElement(myModele.GetRefMont(1, 0.7), PosX, PosY, ZActuel + vDecZ, 0, -1, 0, NomModule)
+                    InsertElement(myModele.GetRefPoteau(1, 0.7), PosX, PosY, ZActuel + vDecZ, 0, -1, 0, NomModule)
                     If myModele.Modele = ClModele.eModele.MultiSYSTEM Then
                         InsertElement("OECGOUP8S", PosX, PosY, ZActuel + vDecZ, 0, -1, 0, NomModule)
                     End If
                     ZActuel += 1
                 ElseIf pHauteurFile - ZActuel >= 0.5 Then
-                    InsertElement(myModele.GetRefMont(0.5, 0.7), PosX, PosY, ZActuel + vDecZ, 0, -1, 0, NomModule)
+                    InsertElement(myModele.GetRefPoteau(0.5, 0.7), PosX, PosY, ZActuel + vDecZ, 0, -1, 0, NomModule)
                     If myModele.Modele = ClModele.eModele.MultiSYSTEM Then
                         InsertElement("OECGOUP8S", PosX, PosY, ZActuel + vDecZ, 0, -1, 0, NomModule)
                     End If

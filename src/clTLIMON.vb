@@ -268,7 +268,7 @@ Public Class clTLIMON
         Dim LargeurDuPalier As Double = 0
         Dim LargeurVoleePalier As Double = 0
 
-        If vTypeTour = clTESCALU.eTypeTour.TypeA Then
+        If vTypeTour = clTESCALU.eTypeTour.Niveaux_2m Then
             Do While HauteurTotale >= 1
                 ' And binds tighter than Or here, so this reads (HauteurTotale - 1 < 2) Or
                 ' ((HauteurTotale - 1) Mod 2 = 1 And ChoixDepart unchecked). With
@@ -1007,7 +1007,7 @@ Public Class clTLIMON
                 ' 0.035, including the extensions above.
                 If aRef = "HMEMB" Then
                     vDecZ = 0.035
-                ElseIf myModele.Modele <> ClModele.eModele.MultiPLAIN Then
+                Else
                     myCurrentDoc.InsereBlock("OECGOUP8S", PosX, PosY, HauteurPoteaux + vDecZ, 0, -1, 0, NomModule, Selection)
                 End If
             Next
@@ -1020,10 +1020,10 @@ Public Class clTLIMON
             Do While (pHauteurFile - HauteurPoteaux) >= 2
                 ' The 3 m piece is used only while the stack is still below 3 m.
                 If Tour.Pot3m = True And HauteurPoteaux < 3 And Tour.HauteurTour >= 3 Then
-                    myCurrentDoc.InsereBlock(myModele.Item(3, 0.7), PosX, PosY, HauteurPoteaux + vDecZ, 0, -1, 0, NomModule, Selection)
+                    myCurrentDoc.InsereBlock(myModele.GetRefPoteau(3, 0.7), PosX, PosY, HauteurPoteaux + vDecZ, 0, -1, 0, NomModule, Selection)
                     HauteurPoteaux += 3
                 Else
-                    myCurrentDoc.InsereBlock(myModele.Item(2, 0.7), PosX, PosY, HauteurPoteaux + vDecZ, 0, -1, 0, NomModule, Selection)
+                    myCurrentDoc.InsereBlock(myModele.GetRefPoteau(2, 0.7), PosX, PosY, HauteurPoteaux + vDecZ, 0, -1, 0, NomModule, Selection)
                     HauteurPoteaux += 2
                 End If
                 If myModele.Modele = ClModele.eModele.MultiSYSTEM Then
@@ -1033,14 +1033,14 @@ Public Class clTLIMON
             Loop
 
             Do While (pHauteurFile - HauteurPoteaux) >= 1
-                myCurrentDoc.InsereBlock(myModele.Item(1, 0.7), PosX, PosY, HauteurPoteaux + vDecZ, 0, -1, 0, NomModule, Selection)
+                myCurrentDoc.InsereBlock(myModele.GetRefPoteau(1, 0.7), PosX, PosY, HauteurPoteaux + vDecZ, 0, -1, 0, NomModule, Selection)
                 If myModele.Modele = ClModele.eModele.MultiSYSTEM Then
                     myCurrentDoc.InsereBlock("OECGOUP8S", PosX, PosY, HauteurPoteaux + vDecZ, 0, -1, 0, NomModule, Selection)
                 End If
                 HauteurPoteaux += 1
             Loop
             Do While pHauteurFile - HauteurPoteaux >= 0.5
-                myCurrentDoc.InsereBlock(myModele.Item(0.5, 0.7), PosX, PosY, HauteurPoteaux + vDecZ, 0, -1, 0, NomModule, Selection)
+                myCurrentDoc.InsereBlock(myModele.GetRefPoteau(0.5, 0.7), PosX, PosY, HauteurPoteaux + vDecZ, 0, -1, 0, NomModule, Selection)
                 If myModele.Modele = ClModele.eModele.MultiSYSTEM Then
                     myCurrentDoc.InsereBlock("OECGOUP8S", PosX, PosY, HauteurPoteaux + vDecZ, 0, -1, 0, NomModule, Selection)
                 End If
@@ -1466,7 +1466,7 @@ Public Class clTLIMON
                     For i As Double = 0.5 To HauteurPorte Step 0.5
                         myTour.myDocument.InsereBlock(myTour.myModele.GetRefLisse(myTour.LargeurVolee), myElement.InsertionPoint.x, DecX, myElement.InsertionPoint.z + i, 0, -1, 0, mySelection.Name, mySelection)
                         myTour.myDocument.RotateLastOnInsPt("Z", 90)
-                        If i = 1.5 Then myTour.myDocument.InsereBlock(myTour.myModele.Item(0.5, 0.7), myElement.InsertionPoint.x, -myTour.LargeurVolee, myElement.InsertionPoint.z + i - 0.5, 0, -1, 0, mySelection.Name, mySelection)
+                        If i = 1.5 Then myTour.myDocument.InsereBlock(myTour.myModele.GetRefPoteau(0.5, 0.7), myElement.InsertionPoint.x, -myTour.LargeurVolee, myElement.InsertionPoint.z + i - 0.5, 0, -1, 0, mySelection.Name, mySelection)
                     Next
                 End If
             ElseIf SizeDimensions.y = 0 Then

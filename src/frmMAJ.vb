@@ -26,20 +26,20 @@ Public Class frmMAJ
 
     End Sub
 
-    Private Sub Start(sender As Object, e As EventArgs) Handles Me.Activated
+    Private Sub Start(sender As Object, e As EventArgs) Handles Me.Activated, Me.Shown
         RemoveHandler Me.Activated, AddressOf Start
         If (started = False) Then
 
             Select Case TypeMaj
                 Case etypeMaj.Bibliotheque
-                    Me.AddItemFileAttente("https://cyrazo.example/dl/multidec/GENERIC.lic", IO.Path.GetTempPath & "GENERIC.lic")
+                    Me.AddItemFileAttente(My.Settings.SiteMiseAJour & "GENERIC.lic", IO.Path.GetTempPath & "GENERIC.lic")
                 Case etypeMaj.Logiciel
-                    Me.AddItemFileAttente("https://cyrazo.example/dl/multidec/MultiDEC.zip", IO.Path.GetTempPath & "MultiDEC.zip")
+                    Me.AddItemFileAttente(My.Settings.SiteMiseAJour & "MultiDEC.zip", IO.Path.GetTempPath & "MultiDEC.zip")
                 Case etypeMaj.All
-                    Me.AddItemFileAttente("https://cyrazo.example/dl/multidec/GENERIC.lic", IO.Path.GetTempPath & "GENERIC.lic")
-                    Me.AddItemFileAttente("https://cyrazo.example/dl/multidec/MultiDEC.zip", IO.Path.GetTempPath & "MultiDEC.zip")
+                    Me.AddItemFileAttente(My.Settings.SiteMiseAJour & "GENERIC.lic", IO.Path.GetTempPath & "GENERIC.lic")
+                    Me.AddItemFileAttente(My.Settings.SiteMiseAJour & "MultiDEC.zip", IO.Path.GetTempPath & "MultiDEC.zip")
                 Case etypeMaj.fc_lite
-                    Me.AddItemFileAttente("https://cyrazo.example/dl/multidec/fc_lite.zip", IO.Path.GetTempPath & "fc_lite.zip")
+                    Me.AddItemFileAttente(My.Settings.SiteMiseAJour & "fc_lite.zip", IO.Path.GetTempPath & "fc_lite.zip")
             End Select
             Me.StartDownload()
 

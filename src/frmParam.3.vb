@@ -66,7 +66,7 @@ Partial Public Class frmParam
         ' needed because the parameter hides the field.
         ClearDecompte()
         Me.FileName = FileName
-        Using oFileDevis As New clFileDevis(clFileDevis.eFileDevisMode.eRoue, CurrentDocument)
+        Using oFileDevis As New clFileDevis(clFileDevis.eFileDevisMode.Open, CurrentDocument)
             oFileDevis.OpenFile(Me.FileName, Me)
         End Using
     End Sub
@@ -98,7 +98,7 @@ Partial Public Class frmParam
         Try
 
             'Sauvegarde du cloud
-            Using oFileDevis As New clFileDevis(clFileDevis.eFileDevisMode.eEcriture, CurrentDocument)
+            Using oFileDevis As New clFileDevis(clFileDevis.eFileDevisMode.Save, CurrentDocument)
                 ' Every tab is saved into the quote file except tabTarif and tabStructure. The
                 ' names are matched exactly as written.
                 For Each oTabPage As TabPage In tabcontrol2.TabPages
@@ -113,8 +113,8 @@ Partial Public Class frmParam
             End Using
             ' The PDF and drawing are only saved when a PDF was produced. If the drawing dialog
             ' returns an empty name, the drawing is not saved.
-            If LastPDF <> "" Then
-                FileCopy(LastPDF, SavePath & "\" & FileName & ".pdf")
+            If CurrentDocument.LastPDF <> "" Then
+                FileCopy(CurrentDocument.LastPDF, SavePath & "\" & FileName & ".pdf")
                 Dim sFilter As String = ""
 
                 Dim SaveFileDlg = CurrentDocument.myDoc.GetSaveFileNameDlg(CurrentDocument.myDoc.FileName, sFilter)

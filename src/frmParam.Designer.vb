@@ -1692,10 +1692,10 @@ Partial Class frmParam
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.GridTarif.AutoGenerateColumns = False
-        Me.GridTarif.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.GridTarif.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.GridTarif.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.RéférenceDataGridViewTextBoxColumn, Me.RefClient2, Me.DésignationDataGridViewTextBoxColumn, Me.PrixUDataGridViewTextBoxColumn, Me.PoidsUDataGridViewTextBoxColumn, Me.FamilleDataGridViewTextBoxColumn, Me.ClassementDataGridViewTextBoxColumn})
         Me.GridTarif.DataSource = Me.TarifBindingSource
+        Me.GridTarif.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.GridTarif.Location = New System.Drawing.Point(3, 43)
         Me.GridTarif.Name = "GridTarif"
         Me.GridTarif.Size = New System.Drawing.Size(1194, 654)
@@ -1755,8 +1755,6 @@ Partial Class frmParam
         '
         'TarifBindingSource
         '
-        Me.TarifBindingSource.DataMember = "Tarif"
-        Me.TarifBindingSource.DataSource = Me.MultiDECDataSet
         '
         'MultiDECDataSet
         '

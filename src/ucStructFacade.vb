@@ -90,11 +90,11 @@ Public Class ucStructFacade : Inherits UserControl
 
         With myStructure
             Select Case .GetModeleHM
-                Case ClModele.eModele.MR, ClModele.eModele.MMR
+                Case ClModele.eModele.MultiRETO, ClModele.eModele.MultiRETO_EMB
                     Dim cbCell As DataGridViewComboBoxColumn = GridPlanchers.Columns("Console")
                     cbCell.Items.Clear()
                     cbCell.Items.AddRange(.DefautValues.ListeConsolesMR)
-                Case ClModele.eModele.MS, ClModele.eModele.MMS
+                Case ClModele.eModele.MultiSYSTEM, ClModele.eModele.MultiFACADE
                     Dim cbCell As DataGridViewComboBoxColumn = GridPlanchers.Columns("Console")
                     cbCell.Items.Clear()
                     cbCell.Items.AddRange(.DefautValues.ListeConsolesMS)

@@ -249,10 +249,10 @@ Public Class ucStructureHM
     End Function
 
     Public Function GetLargeurBase() As ClModele.eLargeurBase
-        Select Case cbLargeurBase.Text
-            Case 0.75, 1.05
+        Select Case True
+            Case cbLargeurBase.Text.Contains("0m75")
                 Return ClModele.eLargeurBase._0m75
-            Case 0.7, 1.0
+            Case cbLargeurBase.Text.Contains("0m70")
                 Return ClModele.eLargeurBase._0m70
             ' Any other value falls back to 0m70.
             Case Else
