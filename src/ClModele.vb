@@ -461,15 +461,15 @@ Public Class ClModele
 
     End Property
     ''' <summary>
-    ''' Length is in three-digit centimetres, e.g. 2.0 m AXEE gives "HMPLIM200AX". SANS returns "".
-    ''' </summary>
-    ''' <summary>
     ''' Plinthe d'angle de la porte du dernier palier : elle court du poteau au montant GC, comme
     ''' les deux traverses HMTRA075 posées au-dessus, d'où une plinthe axée de 0m75.
     ''' </summary>
     Public Function GetRefPlc4(pLargeurTour As Double, pLargeur As Double) As String
         Return GetRefPlinthe(eTypePlinthe.AXEE, 0.75)
     End Function
+    ''' <summary>
+    ''' Length is in three-digit centimetres, e.g. 2.0 m AXEE gives "HMPLIM200AX". SANS returns "".
+    ''' </summary>
     Public Function GetRefPlinthe(pTypePlinthe As eTypePlinthe, pLongueur As Double)
 
 
@@ -500,7 +500,7 @@ Public Class ClModele
 
                 ' The 0.198 and 0.298 limits let a width slightly under 0.2 or 0.3 still count.
                 ' Example: 3.0 m, 0.3 m, base 0.70 gives "HMPLA300298CL5".
-                If pLargeur >= 0.3 Then
+                If pLargeur >= 0.298 Then
                     If vLargeurBase = eLargeurBase._0m70 Then
                         GetRefPlateau &= "298CL"
                         LargeurPlateau = 0.3
@@ -523,7 +523,7 @@ Public Class ClModele
             Case eTypePlateau.OPTISSIMO
                 GetRefPlateau &= Format(pLongueur * 100, "000") 'HMPLA120E
 
-                If pLargeur >= 0.3 Then
+                If pLargeur >= 0.298 Then
                     ' The 0.3 m OPTISSIMO reference ends in "E" with no 5/6 suffix. Only the 0.2 m
                     ' width gets one.
                     GetRefPlateau &= "E"  '''••••ref plateau OPTISSIMO 20mm larg 30m
@@ -546,7 +546,7 @@ Public Class ClModele
                 ' "F" goes before the length and the suffix is always "6". Example: 2.5 m, 0.3 m,
                 ' TYPE_AC gives "HMPLAF2503CL6-AC".
                 GetRefPlateau &= "F" & Format(pLongueur * 100, "000") '"HMPLAF012"
-                If pLargeur >= 0.3 Then
+                If pLargeur >= 0.298 Then
                     GetRefPlateau &= "3CL6"
                     LargeurPlateau = 0.3
                 ElseIf pLargeur >= 0.198 Then

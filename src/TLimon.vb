@@ -14,6 +14,8 @@ Module TLimon
 
         CurrentDoc = pDocument
         CurrentDoc.SetStructure(oTLIMON)
+        ' The kept instance takes back the 3D view's context menu, which another tower may have taken over.
+        CurrentDoc.myControl.ContextMenuStrip = oTLIMON.ContextMenu
 
         ' Widths are listed with "m" between units, so "0m70" becomes a number once "m" is
         ' replaced by SepDec.

@@ -120,7 +120,9 @@ Public Class clFileDevis
                         ParentForm.CurrentFacade.AfficheStructures()
                         myDocDessin.typeStructure = clDocDessin.eTypeStructure.Facade
                     Case 2, 3
+                        ParentForm.AfficheTab(If(TypeFacade = "2", "TabToursLimons", "TabTourEscalier"))
                     Case 1
+                        ParentForm.AfficheTab("TabSafeAccess")
                     Case Else
                 End Select
                 ParentForm.AfficheTab("TabDecompte")
@@ -222,10 +224,10 @@ Public Class clFileDevis
                 Dim tmpAddControl As Control
                 Dim tmpUcStruct As ucStructFacade
                 ' These rows are rebuilt through clMaille and clNiveau. They rely on the grid
-                ' sitting exactly two (or four) parent levels below a ucStructFacade.
+                ' sitting exactly four parent levels below a ucStructFacade.
                 If pGrid.Name = "GridLongMailles" Then
                     With pGrid.Rows
-                        tmpAddControl = pGrid.Parent.Parent
+                        tmpAddControl = pGrid.Parent.Parent.Parent.Parent
                         tmpUcStruct = tmpAddControl.Parent
                         Dim tmpMaille As New clMaille(tmpUcStruct, ReadDataGridViewRow(pGrid, buffer))
                         tmpAddControl.Parent = tmpUcStruct

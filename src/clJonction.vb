@@ -189,7 +189,7 @@ Public Class clJonction
         If myModele.Modele = ClModele.eModele.MultiFACADE And PosX > 0.0 And PosX < Facade.GetStructureFacade.Longueur Then
             files.Add(New clFile(Facade, "FILE_INT", PosX, 0, 0, vHauteurTotale, vAbout))
         ElseIf IsNothing(MailleAvant) Or IsNothing(MailleApres) Or Facade.GetStructureFacade.myStructure.GetTypeSecuInt <> ClModele.eTypeGC.Sans _
-            And Facade.Niveaux(Facade.Niveaux.GetLastRow(DataGridViewElementStates.None)).Cells("Console").Value = "" Then
+            And Facade.Niveaux(Facade.Niveaux.Count - 1).Cells("Console").Value = "" Then
             files.Add(New clFile(Facade, "FILE_INT", PosX, 0, 0, vHauteurTotale, vAbout))
         Else
             files.Add(New clFile(Facade, "FILE_INT", PosX, 0, 0, vHauteurPlancher, vAbout))

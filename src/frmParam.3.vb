@@ -145,6 +145,9 @@ Partial Public Class frmParam
     ''' </summary>
     Public Sub CacheTab(TabKey As String)
         If tabcontrol2.TabPages.ContainsKey(TabKey) Then
+            ' Mono re-enters the tab strip with its old selected index when the page that holds the
+            ' focus is removed; the focus goes to the strip first.
+            If tabcontrol2.TabPages(TabKey).Contains(ActiveControl) OrElse ActiveControl Is tabcontrol2.TabPages(TabKey) Then ActiveControl = tabcontrol2
             HiddenTabControl.TabPages.Add(tabcontrol2.TabPages(TabKey))
             tabcontrol2.TabPages.RemoveByKey(TabKey)
         End If

@@ -220,11 +220,12 @@ Partial Public Class frmParam
 
     Sub CbLargeurEsca_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CbLargeurEsca.SelectedIndexChanged
         ' CStr formats with the current culture, so the comparison matches the combo text as the
-        ' user sees it. Any width other than 1.5 is forced to 2.0.
+        ' user sees it. A value that is not an item of the list (its items are "1m50" and "2m00")
+        ' leaves the selection as chosen, as .NET does; Mono would clear it, hence the Contains.
         If CbLargeurEsca.Text = CStr(1.5) Then
-            CbLargeurEsca.SelectedItem = 1.5
+            If CbLargeurEsca.Items.Contains(1.5) Then CbLargeurEsca.SelectedItem = 1.5
         Else
-            CbLargeurEsca.SelectedItem = 2.0
+            If CbLargeurEsca.Items.Contains(2.0) Then CbLargeurEsca.SelectedItem = 2.0
         End If
 
     End Sub

@@ -416,15 +416,15 @@ Public Class ucStructFacade : Inherits UserControl
                     nv.MajTypeNiveau()
                 End Using
             Case "Console"
-                ' Brackets are kept only on straight structures. Otherwise the cell is put back to
-                ' "Sans".
+                ' Brackets are kept only on straight structures. Otherwise the cell is emptied, the
+                ' "no bracket" value that Dessine and ResetConsole use.
                 If myStructure.ConfigStructure = ClModele.eConfigStructure.Droite Then
                     Using nv As clNiveau = GridPlanchers.Rows(e.RowIndex)
                         nv.MajTypeConsole()
                     End Using
                 Else
                     MsgBox("Les consoles ne sont possibles que pour les structures droites", 48 + 0, "Consoles")
-                    GridPlanchers.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "Sans"
+                    GridPlanchers.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = ""
                 End If
             Case "PareGravois"
                 Using nv As clNiveau = GridPlanchers.Rows(e.RowIndex)
@@ -578,7 +578,7 @@ Public Class ucStructFacade : Inherits UserControl
             Me.DensiteAmarrage = 24
             'verifie si pare gravois législation 
             If Not IsNothing(myFacade) Then
-                If myFacade.ContainsPareGravois Then
+                If ContainsPareGravois() Then
                     MsgBox("1 amarrage pour 24m² est insuffisant avec un paregravois.", MsgBoxStyle.Exclamation, "Amarrage")
                     ' Reselecting the covered entry raises this handler again, which sets the
                     ' density to 12.

@@ -3,7 +3,6 @@
 Namespace VectorDraw.Professional.vdObjects
 
     Partial Public Class vdDocument
-        Private mWorld As New Matrix
         Private ReadOnly grip As New vdSelection("")
 
         Public ReadOnly Property LayOuts As New vdNamedItems(Of vdLayout)
@@ -37,13 +36,13 @@ Namespace VectorDraw.Professional.vdObjects
             End Get
         End Property
 
-        ''' <summary>The getter hands out the live view matrix; the setter keeps a copy.</summary>
+        ''' <summary>The view of the active layout: the getter hands out its live matrix; the setter copies the angles into it.</summary>
         Public Property World2ViewMatrix As Matrix
             Get
-                Return mWorld
+                Return ActiveLayOut.World2ViewMatrix
             End Get
             Set(value As Matrix)
-                mWorld = New Matrix(value)
+                ActiveLayOut.World2ViewMatrix.SetToViewAngles(value.ax, value.ay, value.az)
             End Set
         End Property
 

@@ -8,7 +8,7 @@ Public Class DemarrageTests
                    Assert.NotNull(f.CurrentDocument.myDoc.Blocks.FindName("HMPOT20"))
                    Assert.Equal("2026.1", f.VersionBib)
                    Assert.Equal(20.5, f.MultiDECDataSet.Tarif.FindByRéférence("HMPOT20").Prix_U)
-                   Assert.Equal({"TabRefDevis"}, f.tabcontrol2.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).ToArray())
+                   Assert.Equal({"TabRefDevis"}, Programme.OngletsAuDemarrage)
                    Assert.NotEqual("", f.txtRefDecompte.Text)
                End Sub)
     End Sub

@@ -6,6 +6,8 @@
 Public Module Programme
 
     Private Demarre As Boolean
+    ''' <summary>Les onglets visibles une fois le démarrage fini.</summary>
+    Public OngletsAuDemarrage As String()
 
     Public ReadOnly Property Form As frmParam
         Get
@@ -46,6 +48,7 @@ Public Module Programme
                    f.NouveauToolStripMenuItem.PerformClick()
                    f.CbLargeurEsca.Items.Clear()
                    f.CbLargeurEsca.Items.AddRange(New Object() {"1m50", "2m00"})
+                   OngletsAuDemarrage = f.tabcontrol2.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).ToArray()
                End Sub)
         Demarre = True
     End Sub
