@@ -43,7 +43,7 @@ Module Facade
     ''' </summary>
     Sub NumEtudeAuto()
         ' Créeer un numéro de dossier automatiquement.
-        NumEtude = DateTime.Now.ToString("yyyyMMddhhmm")
+        NumEtude = DateTime.Now.ToString("yyyyMMddHHmm")
         ' The reference field shows the same 12-digit time string kept in NumEtude. It only goes
         ' down to the minute, so two studies started in the same minute get the same number.
         frmParam.txtRefDecompte.Text = NumEtude

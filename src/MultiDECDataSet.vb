@@ -118,13 +118,10 @@ Partial Public Class MultiDECDataSet
             MyBase.New(rb)
         End Sub
 
-        Public Property Référence() As String
+        Public ReadOnly Property Référence() As String
             Get
                 Return CType(Me("Référence"), String)
             End Get
-            Set(ByVal value As String)
-                Me("Référence") = value
-            End Set
         End Property
 
         Public Property RefClient() As String
@@ -140,49 +137,34 @@ Partial Public Class MultiDECDataSet
             Return Me.IsNull("RefClient")
         End Function
 
-        Public Property Désignation() As String
+        Public ReadOnly Property Désignation() As String
             Get
                 Return CType(Me("Désignation"), String)
             End Get
-            Set(ByVal value As String)
-                Me("Désignation") = value
-            End Set
         End Property
 
-        Public Property Prix_U() As Double
+        Public ReadOnly Property Prix_U() As Double
             Get
                 Return CType(Me("Prix U"), Double)
             End Get
-            Set(ByVal value As Double)
-                Me("Prix U") = value
-            End Set
         End Property
 
-        Public Property Poids_U() As Double
+        Public ReadOnly Property Poids_U() As Double
             Get
                 Return CType(Me("Poids U"), Double)
             End Get
-            Set(ByVal value As Double)
-                Me("Poids U") = value
-            End Set
         End Property
 
-        Public Property Famille() As String
+        Public ReadOnly Property Famille() As String
             Get
                 Return CType(Me("Famille"), String)
             End Get
-            Set(ByVal value As String)
-                Me("Famille") = value
-            End Set
         End Property
 
-        Public Property Classement() As Integer
+        Public ReadOnly Property Classement() As Integer
             Get
                 Return CType(Me("Classement"), Integer)
             End Get
-            Set(ByVal value As Integer)
-                Me("Classement") = value
-            End Set
         End Property
     End Class
 

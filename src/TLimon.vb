@@ -80,7 +80,7 @@ Module TLimon
                 MsgBox("En maille de 0m75/1m05 seuls les plateaux NF sont possibles.", MsgBoxStyle.Exclamation, "Tour Escalier Limon")
                 ' A list without the NF entry leaves the index at -1 and validation stops.
                 frmParam.cbPlateauxLIMON.SelectedIndex = frmParam.cbPlateauxLIMON.Items.IndexOf("Standards (NF)")
-                If frmParam.cbPlateauxLIMON.SelectedIndex <= 0 Then
+                If frmParam.cbPlateauxLIMON.SelectedIndex < 0 Then
                     Return False
                 End If
             End If

@@ -284,8 +284,8 @@ Partial Public Class frmParam
     Private Sub CbConfigTourLimon_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CbConfigTourLimon.SelectedIndexChanged
         ChoixDepart.Visible = False
         Select Case CbConfigTourLimon.Text
-            Case "Tour Classique"
-            Case "Tour étages alternés 1/2m"
+            Case "Classique (étages courants 2m)"
+            Case "Etages alternés 1m/2m"
                 ChoixDepart.Visible = True
         End Select
     End Sub

@@ -153,10 +153,10 @@ Public Class LicenceTests
                        ' L'onglet Tarif, caché sur les postes ordinaires, affiché comme sur le serveur.
                        f.AfficheTab("tabTarif")
                        f.tabcontrol2.SelectedTab = f.tabTarif
-                       f.MultiDECDataSet.Tarif.FindByRéférence("HMTUBAMA").Désignation = "Tube amarrage 1m"
+                       f.MultiDECDataSet.Tarif.FindByRéférence("HMTUBAMA")("Désignation") = "Tube amarrage 1m"
                        f.btnSaveBIB.PerformClick()
                        f.CacheTab("tabTarif")
-                       f.MultiDECDataSet.Tarif.FindByRéférence("HMTUBAMA").Désignation = "non sauvé"
+                       f.MultiDECDataSet.Tarif.FindByRéférence("HMTUBAMA")("Désignation") = "non sauvé"
                        OpenBib(f.MultiDECDataSet)
                    End Sub)
             Assert.Empty(Ui.Messages)

@@ -151,6 +151,39 @@ Public Class ToursTests
                    Assert.Equal(2, q("HMESCHA2510LIM"))
                    Assert.Equal(4, q("HMESCHA2520LIM"))
                    Assert.Equal(8, q("HMPLIM150AX"))
+                   ' Chaque palier : deux rangées de cinq plateaux de 0m30 (1m50 moins quatre fois 0m30
+                   ' laisse 0,2999…) ; le seul plateau de 0m20 est celui du demi-palier de la volée de 1 m.
+                   Assert.Equal(68, q("HMPLA070298CL6"))
+                   Assert.Equal(1, q("HMPLA0702CL6"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TourLimonMaille075PrendLesPlateauxNF()
+        Programme.Demarrer()
+        Ui.Run(Sub()
+                   Dim f = Programme.Form
+                   NouveauDevis(f.btnTourLimon)
+                   ' Le départ en escalier 2m ne se choisit que sur une tour à étages alternés.
+                   f.CbConfigTourLimon.SelectedIndex = 0
+                   f.CbConfigTourLimon.SelectedIndex = 1
+                   Assert.True(f.ChoixDepart.Visible)
+                   f.CbConfigTourLimon.SelectedIndex = 0
+                   Assert.False(f.ChoixDepart.Visible)
+                   ' Plateaux Optissimo choisis après la maille 0m75/1m05 : remis en NF, et la tour est dessinée.
+                   f.cbMailleBaseLIMON.SelectedIndex = 1
+                   f.cbPlateauxLIMON.SelectedIndex = 1
+                   f.CbLPalierLimon.SelectedIndex = 2
+                   f.CbLVoleeLimon.SelectedIndex = 0
+                   f.TxtHauteurLimon.Text = "5"
+                   Ui.Repondre("OK")
+                   f.btnComposeTLIMON.PerformClick()
+                   Assert.Equal({"En maille de 0m75/1m05 seuls les plateaux NF sont possibles."}, Ui.Messages)
+                   Assert.Equal("Standards (NF)", f.cbPlateauxLIMON.Text)
+                   ' Paliers de 1m50 sur toute la largeur : quatre plateaux NF de 0m305 et un de 0m20.
+                   Dim q = Decompte()
+                   Assert.Equal(16, q("HMPLA1503CL6"))
+                   Assert.Equal(4, q("HMPLA1502CL6"))
                End Sub)
     End Sub
 
