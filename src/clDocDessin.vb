@@ -311,7 +311,7 @@ Public Class clDocDessin
         End Select
     End Sub
 
-    Private Sub AddDecItem(pReference As String, pQte As Integer, ByRef pDecompte As MultiDECDataSet.DecompteDataTable)
+    Friend Sub AddDecItem(pReference As String, pQte As Integer, ByRef pDecompte As MultiDECDataSet.DecompteDataTable)
         ' Rows are keyed by reference, so a repeat call adds to the quantity instead of adding a
         ' duplicate row.
         Dim vDecItem As MultiDECDataSet.DecompteRow = pDecompte.FindByRéférence(pReference)

@@ -9,15 +9,7 @@ Partial Public Class frmParam
         vDecompte.Rows.Clear()
         For Each sa As clSafeAccess In SafeAccess
             For Each Item As clItemDecompte In sa.Nomenclature()
-                Dim vDecItem As MultiDECDataSet.DecompteRow = vDecompte.FindByRéférence(Item.Code)
-                If IsNothing(vDecItem) Then
-                    vDecItem = vDecompte.NewDecompteRow
-                    vDecItem.Référence = Item.Code
-                    vDecItem.Quantite = Item.Qte
-                    vDecompte.AddDecompteRow(vDecItem)
-                Else
-                    vDecItem.Quantite += Item.Qte
-                End If
+                CurrentDocument.AddDecItem(Item.Code, Item.Qte, vDecompte)
             Next
         Next
         CurrentDocument.AfficheDecompte(GridDecompte)
