@@ -5,7 +5,7 @@ set -uo pipefail
 cd "$(dirname "$0")/.."
 dotnet build MultiDEC.slnx -nologo -v q -clp:ErrorsOnly || exit 1
 work="$(mktemp -d)"
-export MONO_IOMAP=all TMPDIR="$work/tmp" TEMP="$work/tmp" TMP="$work/tmp" XDG_CONFIG_HOME="$work/config" XDG_DATA_HOME="$work/data"
+export LANG=fr_FR.UTF-8 MONO_IOMAP=all TMPDIR="$work/tmp" TEMP="$work/tmp" TMP="$work/tmp" XDG_CONFIG_HOME="$work/config" XDG_DATA_HOME="$work/data"
 mkdir -p "$TMPDIR" "$XDG_CONFIG_HOME" "$XDG_DATA_HOME"
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 xvfb-run -a mono "$runner" tests/MultiDEC.Tests/bin/Debug/net48/MultiDEC.Tests.dll -noshadow -xml "$work/results.xml" "$@"

@@ -30,6 +30,8 @@ Public Module Programme
     Public Sub Demarrer()
         If Demarre Then Exit Sub
         Ui.Run(Sub()
+                   ' Comme l'écran de démarrage, avant la fenêtre principale.
+                   OptionRegionales.DecimalSeparator = "."
                    Dim f = Form
                    ' La fenêtre s'affiche sans son Load, que la licence arrêterait ; ses étapes suivent.
                    Dim load = f.GetType().GetMethod("Form2_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
