@@ -191,7 +191,7 @@ Public Class frmMAJ
             End Try
             If (IO.File.Exists(IO.Path.GetTempPath & "fc_lite\setup.exe")) Then
                 Me.txtConsole.Text &= "Lancement de l'installation" + vbCrLf
-                System.Diagnostics.Process.Start(Chr(34) & IO.Path.GetTempPath & "fc_lite\setup.exe" & Chr(34))
+                System.Diagnostics.Process.Start(IO.Path.GetTempPath & "fc_lite\setup.exe")
             End If
         Else
             Me.txtConsole.Text &= "Echec du process d'installation fc_lite" + vbCrLf

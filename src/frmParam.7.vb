@@ -80,6 +80,7 @@ Partial Public Class frmParam
 
         CurrentTescalu.Hauteur = CInt("0" + Me.TxtHauteuresca.Text)
         CurrentTescalu.TypeTour = cbConfigTourEsca.SelectedIndex
+        CurrentTescalu.Pot3m = chk3mTESCAL.Checked
         CurrentTescalu.SetLargeur(CbLargeurEsca.SelectedIndex)
 
         ' A new model is created on every run with a fixed default, then overwritten from the

@@ -10,15 +10,16 @@ Public Class MiseAJourTests
     <Fact>
     Public Sub InstallerFileConverterLiteAuDemarrage()
         Using site As New SiteMAJ("3.0.0.0")
-            Dim d = NouveauDossier(False), tmp = IO.Path.Combine(d, "tmp")
-            VerifieMessages(ProcessusEnfant.Demarrer(d, site.Adresse, "Yes", "frmMAJ", "Cancel"), "File Converter Lite doit être installé", Echec, Licence)
-            ' frmMAJ a téléchargé l'archive et décompressé l'installateur ; sous Mono, son lancement
-            ' (chemin entre guillemets) échoue, d'où son message d'échec.
-            Assert.True(IO.File.Exists(IO.Path.Combine(tmp, "fc_lite", "setup.exe")))
-            Assert.False(IO.File.Exists(IO.Path.Combine(tmp, "setup-ran.txt")))
-            ' L'installateur lancé comme sous Windows ; au démarrage suivant, plus de question
-            ' (ni de mise à jour : le site publie la version en cours).
-            ProcessusEnfant.Executer(d, IO.Path.Combine(tmp, "fc_lite", "setup.exe"))
+            Dim d = NouveauDossier(False)
+            VerifieMessages(ProcessusEnfant.Demarrer(d, site.Adresse, "Yes", "frmMAJ", "Cancel"), "File Converter Lite doit être installé", Licence)
+            ' frmMAJ a téléchargé l'archive, décompressé et lancé l'installateur, qui installe
+            ' File Converter Lite ; au démarrage suivant, plus de question (ni de mise à jour : le
+            ' site publie la version en cours).
+            Dim installe = IO.Path.Combine(d, "config", "File Converter Lite"), limite = Now.AddSeconds(60)
+            Do Until IO.Directory.Exists(installe) OrElse Now > limite
+                Threading.Thread.Sleep(100)
+            Loop
+            Assert.True(IO.Directory.Exists(installe))
             VerifieMessages(ProcessusEnfant.Demarrer(d, site.Adresse, "Cancel"), Licence)
         End Using
     End Sub

@@ -76,6 +76,16 @@ Public Class ToursTests
                    Assert.Equal(1, q("HMTIP150"))
                    Assert.Equal(2, q("HMPLA150298CL6"))
                    Assert.False(q.ContainsKey("HMMONTGCE"))
+                   ' Départ en poteaux de 3m : un poteau de 3 m sur l'embase, puis 2 m et 1 m.
+                   Dim f = Programme.Form
+                   f.tabcontrol2.SelectTab("tabTourEscalier")
+                   f.chk3mTESCAL.Checked = True
+                   f.btnModeliserTESCALU.PerformClick()
+                   f.chk3mTESCAL.Checked = False
+                   q = Decompte()
+                   Assert.Equal(4, q("HMPOT30"))
+                   Assert.Equal(4, q("HMPOT20"))
+                   Assert.Equal(4, q("HMPOT10"))
                End Sub)
     End Sub
 
