@@ -1,7 +1,8 @@
 ' Stand-in for Excel's automation server (this is not Excel): only the members that MultiDEC's
 ' export to Excel calls. Workbooks.Add reads the template through NPOI (.xls or .xlsx) into
 ' cells held in memory; SaveAs writes those sheets and cells back through NPOI. Formulas are kept
-' as written: nothing here evaluates them, the saved file asks to be recalculated on opening.
+' as written, their row references moved as Excel moves them when rows are copied, inserted or
+' deleted: nothing here evaluates them, the saved file asks to be recalculated on opening.
 Namespace Microsoft.Office.Interop.Excel
 
     Public Enum XlFileFormat
@@ -13,8 +14,9 @@ Namespace Microsoft.Office.Interop.Excel
         Public Property Visible As Boolean
         Public Property DisplayAlerts As Boolean = True
         Public ReadOnly Property Workbooks As Workbooks
-        ' Rows taken by the last Range.Copy, put in by Range.Insert.
+        ' Rows taken by the last Range.Copy, from row CopieLigne on, put in by Range.Insert.
         Friend Copie As List(Of SortedDictionary(Of Integer, Object))
+        Friend CopieLigne As Integer
 
         Public Sub New()
             Workbooks = New Workbooks(Me)
@@ -185,18 +187,48 @@ Namespace Microsoft.Office.Interop.Excel
         Public Sub Calculate()
         End Sub
 
-        ' Moves the rows from Depuis on by n rows (down when n > 0).
+        ' Moves the rows from Depuis on by n rows (down when n > 0; when n < 0, rows Depuis + n to
+        ' Depuis - 1 are gone) and, as Excel does, the references of the sheet's formulas to them.
         Friend Sub Decaler(Depuis As Integer, n As Integer)
             Dim Nouvelles As New SortedDictionary(Of Integer, SortedDictionary(Of Integer, Object))
             For Each l In Lignes
                 Nouvelles(If(l.Key >= Depuis, l.Key + n, l.Key)) = l.Value
             Next
             Lignes = Nouvelles
+            For Each l In Lignes.Values
+                For Each c In l.Keys.ToList()
+                    If TypeOf l(c) Is Formule Then
+                        l(c) = DirectCast(l(c), Formule).Decale(Function(r, Absolue, Bout)
+                                                                    If r >= Depuis Then Return r + n
+                                                                    If r < Depuis + Math.Min(n, 0) Then Return r
+                                                                    ' A range keeps its rows that remain.
+                                                                    Return If(Bout = 1, Depuis + n, If(Bout = 2, Depuis + n - 1, 0))
+                                                                End Function)
+                    End If
+                Next
+            Next
         End Sub
     End Class
 
     Friend Class Formule
         Public Texte As String  'Sans le "=" de tête
+
+        ' A cell reference outside quoted texts and sheet names: column and row, each maybe with
+        ' "$", and a second cell after ":" for a range. References to other sheets are left alone.
+        Private Shared ReadOnly Reference As New Regex("""[^""]*""|'[^']*'|(?<![\w.!$:])(\$?[A-Z]{1,3})(\$?)(\d+)(?::(\$?[A-Z]{1,3})(\$?)(\d+))?(?![\w(!])")
+
+        ' The formula with each row reference replaced by Ligne(row, written with "$", 0 for a
+        ' single cell, 1 for a range's first cell, 2 for its last). A row under 1, or a range with
+        ' no row left, gives #REF!, as in Excel.
+        Friend Function Decale(Ligne As Func(Of Integer, Boolean, Integer, Integer)) As Formule
+            Return New Formule With {.Texte = Reference.Replace(Texte, Function(m)
+                If Not m.Groups(3).Success Then Return m.Value
+                Dim l1 = Ligne(CInt(m.Groups(3).Value), m.Groups(2).Value = "$", If(m.Groups(6).Success, 1, 0))
+                If Not m.Groups(6).Success Then Return If(l1 < 1, "#REF!", m.Groups(1).Value & m.Groups(2).Value & l1)
+                Dim l2 = Ligne(CInt(m.Groups(6).Value), m.Groups(5).Value = "$", 2)
+                Return If(l1 < 1 OrElse l2 < l1, "#REF!", m.Groups(1).Value & m.Groups(2).Value & l1 & ":" & m.Groups(4).Value & m.Groups(5).Value & l2)
+            End Function)}
+        End Function
     End Class
 
     ' A cell (Colonne > 0) or whole rows Ligne1 to Ligne2 (Colonne = 0).
@@ -291,17 +323,25 @@ Namespace Microsoft.Office.Interop.Excel
                 Copie.Add(If(Feuille.Lignes.ContainsKey(r), New SortedDictionary(Of Integer, Object)(Feuille.Lignes(r)), Nothing))
             Next
             Feuille.Classeur.App.Copie = Copie
+            Feuille.Classeur.App.CopieLigne = Ligne1
         End Sub
 
         ' Shifts the rows from Ligne1 down and, after a Copy, fills the new rows with the copied
-        ' ones; else they stay empty.
+        ' ones, whose relative row references move with them; else they stay empty.
         Public Sub Insert()
             Dim Copie = Feuille.Classeur.App.Copie
             Dim n = If(Copie Is Nothing, Ligne2 - Ligne1 + 1, Copie.Count)
+            Dim d = Ligne1 - Feuille.Classeur.App.CopieLigne
             Feuille.Decaler(Ligne1, n)
             If Copie Is Nothing Then Exit Sub
             For i = 0 To n - 1
-                If Copie(i) IsNot Nothing Then Feuille.Lignes(Ligne1 + i) = New SortedDictionary(Of Integer, Object)(Copie(i))
+                If Copie(i) IsNot Nothing Then
+                    Dim l As New SortedDictionary(Of Integer, Object)(Copie(i))
+                    For Each c In l.Keys.ToList()
+                        If TypeOf l(c) Is Formule Then l(c) = DirectCast(l(c), Formule).Decale(Function(r, Absolue, Bout) If(Absolue, r, r + d))
+                    Next
+                    Feuille.Lignes(Ligne1 + i) = l
+                End If
             Next
         End Sub
 

@@ -98,11 +98,11 @@ Public Class ExcelTests
             Assert.Equal(If(nomFeuille = "DEVIS TYPE", 0.0, 0.3), Cellule(sh, 1, 7))
             Assert.Equal(titre.Replace(vbCrLf, vbLf), Cellule(sh, 7, 1))
             For i = 0 To n - 1
-                Assert.Equal({lignes(i).Ref, If(lignes(i).Designation = "", Nothing, lignes(i).Designation), lignes(i).Qte, "=C10*E10"},
+                Assert.Equal({lignes(i).Ref, If(lignes(i).Designation = "", Nothing, lignes(i).Designation), lignes(i).Qte, $"=C{10 + i}*E{10 + i}"},
                              {Cellule(sh, 10 + i, 1), Cellule(sh, 10 + i, 2), Cellule(sh, 10 + i, 3), Cellule(sh, 10 + i, 6)})
             Next
             Assert.Equal({"Total", $"=SOMME(F10:F{9 + n})"}, {Cellule(sh, 10 + n, 1), Cellule(sh, 10 + n, 6)})
-            Assert.Equal({"HMTUBAMA", "Tube amarrage", 4.0, 4.0, "=C16*E16"},
+            Assert.Equal({"HMTUBAMA", "Tube amarrage", 4.0, 4.0, $"=C{15 + n}*E{15 + n}"},
                          {Cellule(sh, 15 + n, 1), Cellule(sh, 15 + n, 2), Cellule(sh, 15 + n, 3), Cellule(sh, 15 + n, 4), Cellule(sh, 15 + n, 6)})
             Assert.Equal({"Total amarrage", $"=SOMME(F{15 + n}:F{15 + n})"}, {Cellule(sh, 16 + n, 1), Cellule(sh, 16 + n, 6)})
             If nomFeuille = "DEVIS TYPE" Then
@@ -115,7 +115,7 @@ Public Class ExcelTests
         Next
         Using fs = IO.File.OpenRead(nom & ".xls")
             Dim xls As New NPOI.HSSF.UserModel.HSSFWorkbook(fs)
-            Assert.Equal("HMTUBAMA", Cellule(xls.GetSheet("DEVIS TYPE"), 15 + n, 1))
+            Assert.Equal({"HMTUBAMA", "=C11*E11"}, {Cellule(xls.GetSheet("DEVIS TYPE"), 15 + n, 1), Cellule(xls.GetSheet("DEVIS TYPE"), 11, 6)})
         End Using
     End Sub
 
