@@ -164,11 +164,13 @@ Public Class clJonction
         Next lfile
     End Sub
     ''' <summary>
-    ''' The post lines are rebuilt from the heights cached in the constructor, not from the current
-    ''' facade values.
+    ''' The old post lines leave the model, then are rebuilt from the heights cached in the
+    ''' constructor, not from the current facade values.
     ''' </summary>
     Public Sub MajFiles()
-        files.Clear()
+        Do While files.Count > 0
+            DeleteFile(0)
+        Loop
         Createfiles()
     End Sub
     ''' <summary>

@@ -227,6 +227,7 @@ Public Class ucStructFacade : Inherits UserControl
         End Get
         Set(value As Integer)
             Me.txtNbreAcces.Text = value.ToString("0")
+            prevNbAcces = value
         End Set
     End Property
 
@@ -299,12 +300,14 @@ Public Class ucStructFacade : Inherits UserControl
     End Function
 
     Public Sub AfficheMailles()
-        ' This only clears the flag.
+        ' Shows the number of bays, then clears the flag.
+        lblNbreMailles.Text = myFacade.Mailles.Count
         myFacade.FlagNewCompoMailles = False
     End Sub
 
     Public Sub AfficheNiveaux()
-        myFacade.FlagNewCompoMailles = False
+        lblNbreNiveauPlateaux.Text = myFacade.Niveaux.Count
+        myFacade.FlagNewCompoNiveaux = False
     End Sub
 
     Private Sub txtLongTotale_Validated(sender As Object, e As EventArgs) Handles txtLongTotale.Validated
@@ -409,7 +412,7 @@ Public Class ucStructFacade : Inherits UserControl
         End If
     End Sub
 
-    Private Sub GridPlanchers_CellValidated(sender As Object, e As DataGridViewCellEventArgs) Handles GridPlanchers.CellValidated
+    Private Sub GridPlanchers_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles GridPlanchers.CellEndEdit
         Select Case GridPlanchers.Columns(e.ColumnIndex).Name
             Case "TypePlancher"
                 Using nv As clNiveau = GridPlanchers.Rows(e.RowIndex)

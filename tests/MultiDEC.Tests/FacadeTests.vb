@@ -1,7 +1,8 @@
 ''' <summary>
 ''' Façade : Réf. Devis ▸ « Façade » pose ucStructureHM sur l'onglet « Façade 2020 », ses sections
 ''' S1/S2/S3 (ucStructFacade) se composent de leurs saisies, « Dessine » les dessine et remplit le
-''' décompte. Les saisies passent par l'événement Validated du champ, comme à la sortie du champ.
+''' décompte. Les saisies passent par l'événement Validated du champ, comme à la sortie du champ ;
+''' celles des niveaux par l'édition de la grille.
 ''' </summary>
 Public Class FacadeTests
 
@@ -36,9 +37,17 @@ Public Class FacadeTests
         Saisit(pS.cbLargeurMaille, "0m70")
     End Sub
 
+    ''' <summary>Édite la cellule d'un niveau (liste ou case à cocher), puis passe à la cellule « Niveau ».</summary>
     Private Shared Sub Cellule(pS As ucStructFacade, pNiveau As Integer, pColonne As String, pValeur As Object)
-        pS.GridPlanchers.Rows(pNiveau).Cells(pColonne).Value = pValeur
-        Ui.Appelle(pS.GridPlanchers, "OnCellValidated", New DataGridViewCellEventArgs(pS.GridPlanchers.Columns(pColonne).Index, pNiveau))
+        Dim g = pS.GridPlanchers
+        g.CurrentCell = g.Rows(pNiveau).Cells(pColonne)
+        g.BeginEdit(True)
+        If TypeOf g.EditingControl Is ComboBox Then
+            CType(g.EditingControl, ComboBox).SelectedItem = pValeur
+        Else
+            CType(g.CurrentCell, IDataGridViewEditingCell).EditingCellFormattedValue = pValeur
+        End If
+        g.CurrentCell = g.Rows(pNiveau).Cells("Niveau")
     End Sub
 
     ''' <summary>Les lignes du décompte affiché : référence → quantité.</summary>
@@ -181,11 +190,49 @@ Public Class FacadeTests
                    Ui.Repondre("OK")
                    Cellule(s1, 2, "Console", "HMCON700E")
                    Assert.Equal({"Les consoles ne sont possibles que pour les structures droites"}, Ui.Messages)
+                   Assert.Equal("", s1.GridPlanchers.Rows(2).Cells("Console").Value)
                    Section(h.S2, "6", "7")
                    Ui.Repondre()
                    Dessine(h)
                    Assert.Empty(Ui.Messages)
                    Assert.False(Decompte().ContainsKey("HMCON700E"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NombreDAccesRessaisiEtNombresAffiches()
+        Programme.Demarrer()
+        Ui.Run(Sub()
+                   Dim s1 = NouvelleFacade().S1
+                   Saisit(s1.cbLongueurMaillePref, "2m50")
+                   Section(s1, "12.4", "8")
+                   Saisit(s1.txtNbreAcces, "2")
+                   ' 4 mailles de 2m50 et une de 2m00 ; un niveau « Accès Seul » puis 4 niveaux complets.
+                   Assert.Equal({"5", "5"}, {s1.lblNbreMailles.Text, s1.lblNbreNiveauPlateaux.Text})
+                   ' Une nouvelle longueur remet le nombre d'accès calculé (1) ; 2 ressaisi donne 2 mailles d'accès.
+                   Saisit(s1.txtLongTotale, "15")
+                   Assert.Equal({"1", "6"}, {s1.txtNbreAcces.Text, s1.lblNbreMailles.Text})
+                   Saisit(s1.txtNbreAcces, "2")
+                   Assert.Equal(2, s1.myFacade.Mailles.Cast(Of clMaille).Count(Function(m) m.TypeMaille = clMaille.eTypeMaille.Accès))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Poteaux3mCochesApresLeDessin()
+        Programme.Demarrer()
+        Ui.Run(Sub()
+                   Dim f = Programme.Form
+                   Dim h = NouvelleFacade()
+                   Section(h.S1, "12", "7")
+                   Dessine(h)
+                   ' Les 10 files sont remplacées : poteau de 3 m sur le socle, puis 2 + 2 + 1 m jusqu'à 8 m.
+                   ' Un clic sur la case (sous Mono, poser Checked ne lève pas CheckStateChanged).
+                   f.tabcontrol2.SelectedTab = f.TabFacade2020
+                   Ui.Appelle(h.S1.chkPot3m, "OnClick", EventArgs.Empty)
+                   f.tabcontrol2.SelectTab("tabDecompte")
+                   f.btnDecompte.PerformClick()
+                   Dim d = Decompte()
+                   Assert.Equal({10, 10, 10, 20, 10}, {d("HMSOCREG"), d("HMEMB"), d("HMPOT30"), d("HMPOT20"), d("HMPOT10")})
                End Sub)
     End Sub
 
