@@ -119,10 +119,13 @@ Public Class clFileDevis
                         End Select
                         ParentForm.CurrentFacade.AfficheStructures()
                         myDocDessin.typeStructure = clDocDessin.eTypeStructure.Facade
-                    Case 2, 3
-                        ParentForm.AfficheTab(If(TypeFacade = "2", "TabToursLimons", "TabTourEscalier"))
+                    Case 2
+                        ParentForm.InitTourLimon()
+                    Case 3
+                        ParentForm.InitTourAlu()
                     Case 1
-                        ParentForm.AfficheTab("TabSafeAccess")
+                        TypeStructure = clDocDessin.eTypeStructure.SafeAccess
+                        ParentForm.InitSafeAccess()
                     Case Else
                 End Select
                 ParentForm.AfficheTab("TabDecompte")

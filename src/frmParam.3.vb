@@ -69,6 +69,8 @@ Partial Public Class frmParam
         Using oFileDevis As New clFileDevis(clFileDevis.eFileDevisMode.Open, CurrentDocument)
             oFileDevis.OpenFile(Me.FileName, Me)
         End Using
+        ' The totals are not saved: they are those of the opened count.
+        MajMontantDecompte()
     End Sub
 
     Private Sub SaveDevis(FileName As String)
@@ -76,9 +78,10 @@ Partial Public Class frmParam
         Dim oStreamWriter As StreamWriter = Nothing
         ' A full path is split into its file name and its folder. For example,
         ' "C:\Devis\Q7\Q7-X.mdc" gives FileName "Q7-X.mdc" and SavePath "C:\Devis\Q7".
-        ' Substring(1) removes the leading backslash added by the loop.
-        If FileName.Contains("\") Then
-            Dim arrFile = FileName.Split({"\"c})
+        ' Substring(1) removes the leading backslash added by the loop. Mono's file dialogs
+        ' give "/" separators.
+        If FileName.Contains("\") Or FileName.Contains("/") Then
+            Dim arrFile = FileName.Split({"\"c, "/"c})
             FileName = arrFile(arrFile.GetUpperBound(0))
             SavePath = ""
             For Each sPath In arrFile

@@ -221,6 +221,13 @@ Partial Public Class frmParam
         End Try
     End Sub
 
+    Private Sub GridDecompte_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles GridDecompte.CellEndEdit
+        ' A reference picked in the new row reads as empty until the row is added: under Mono
+        ' that is after this event, so the row is filled once it is. Under .NET the row is added
+        ' as soon as the pick starts, and CellValueChanged has already filled it.
+        If e.ColumnIndex = 0 AndAlso GridDecompte.Rows(e.RowIndex).IsNewRow Then BeginInvoke(New Action(Sub() GridDecompte_CellValueChanged(sender, e)))
+    End Sub
+
     Private Sub FaceToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles FaceToolStripMenuItem.Click
         ' Angles are in degrees: 270° around X for the front view, 0 for the side view, and (0,
         ' 90, 0) for the top view.

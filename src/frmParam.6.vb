@@ -353,44 +353,51 @@ Partial Public Class frmParam
 
             If Not IsNothing(CurrentTescalu) Then NouveauDevis()
 
-            Cursor = Cursors.WaitCursor
-            TypeStructure = clDocDessin.eTypeStructure.EscaliersAlu
-            CurrentTescalu = New clTESCALU(CurrentDocument)
-            AfficheTab("TabTourEscalier")
-            tabcontrol2.SelectTab("TabTourEscalier")
-            tabcontrol2.TabPages("TabTourEscalier").Focus()
-
-            btnFacade.Enabled = False
-            btnTourLimon.Enabled = False
-
-            DisableButton(sender)
-
-            Cursor = Cursors.Default
-
+            InitTourAlu()
         End If
+    End Sub
+
+    ''' <summary>The set-up of the aluminium tower button after its question; OpenFile runs it too.</summary>
+    Friend Sub InitTourAlu()
+        Cursor = Cursors.WaitCursor
+        TypeStructure = clDocDessin.eTypeStructure.EscaliersAlu
+        CurrentTescalu = New clTESCALU(CurrentDocument)
+        AfficheTab("TabTourEscalier")
+        tabcontrol2.SelectTab("TabTourEscalier")
+        tabcontrol2.TabPages("TabTourEscalier").Focus()
+
+        btnFacade.Enabled = False
+        btnTourLimon.Enabled = False
+
+        DisableButton(btnTourAlu)
+
+        Cursor = Cursors.Default
     End Sub
 
     Private Sub btnTourLimon_Click(sender As Object, e As EventArgs) Handles btnTourLimon.Click
         If IsNothing(StructureLimon) OrElse MsgBox("Abandonner le devis en cours et créer un nouveau devis ?", MsgBoxStyle.Question + MsgBoxStyle.OkCancel, "Nouveau Devis") = MsgBoxResult.Ok Then
             If Not IsNothing(StructureLimon) Then NouveauDevis()
 
-
-            Cursor = Cursors.WaitCursor
-            TypeStructure = clDocDessin.eTypeStructure.EscalierLimons
-            ' The drawing is emptied before the tower form is initialised.
-            CurrentDocument.CleanDoc()
-
-            TLimon.InitFormLimon()
-
-            AfficheTab("TabToursLimons")
-            tabcontrol2.SelectTab("TabToursLimons")
-            tabcontrol2.TabPages("TabToursLimons").Focus()
-
-            DisableButton(sender)
-
-
-            Cursor = Cursors.Default
+            InitTourLimon()
         End If
+    End Sub
+
+    ''' <summary>The set-up of the stringer tower button after its question; OpenFile runs it too.</summary>
+    Friend Sub InitTourLimon()
+        Cursor = Cursors.WaitCursor
+        TypeStructure = clDocDessin.eTypeStructure.EscalierLimons
+        ' The drawing is emptied before the tower form is initialised.
+        CurrentDocument.CleanDoc()
+
+        TLimon.InitFormLimon()
+
+        AfficheTab("TabToursLimons")
+        tabcontrol2.SelectTab("TabToursLimons")
+        tabcontrol2.TabPages("TabToursLimons").Focus()
+
+        DisableButton(btnTourLimon)
+
+        Cursor = Cursors.Default
     End Sub
 
 
@@ -402,16 +409,21 @@ Partial Public Class frmParam
 
             If Not IsNothing(SafeAccess) Then NouveauDevis()
 
-            Cursor = Cursors.WaitCursor
-            Init(CurrentDocument)
-            AfficheTab("TabSafeAccess")
-            tabcontrol2.SelectTab("TabSafeAccess")
-            tabcontrol2.TabPages("TabSafeAccess").Focus()
-
-            DisableButton(sender)
-
-            Cursor = Cursors.Default
+            InitSafeAccess()
         End If
+    End Sub
+
+    ''' <summary>The set-up of the SafeAccess button after its question; OpenFile runs it too.</summary>
+    Friend Sub InitSafeAccess()
+        Cursor = Cursors.WaitCursor
+        Init(CurrentDocument)
+        AfficheTab("TabSafeAccess")
+        tabcontrol2.SelectTab("TabSafeAccess")
+        tabcontrol2.TabPages("TabSafeAccess").Focus()
+
+        DisableButton(btnSafeAccess)
+
+        Cursor = Cursors.Default
     End Sub
 
 

@@ -255,6 +255,85 @@ Public Class DevisTests
     End Sub
 
     <Fact>
+    Public Sub OuvrirUnDevisDeTourDansUnProgrammeNeuf()
+        Programme.Demarrer()
+        Dim fichier As String = Nothing, vus As String() = Nothing
+        Ui.Run(Sub()
+                   Dim f = Nouveau()
+                   Dim dossier = DossierDevis(f)
+                   TourAlu(f)
+                   f.cbPlateauxTESCAL.SelectedIndex = 1
+                   f.cbMailleBaseTESCAL.SelectedIndex = 1
+                   f.cbConfigTourEsca.SelectedIndex = 0
+                   f.CbLargeurEsca.SelectedIndex = 0
+                   f.TxtHauteuresca.Text = "6"
+                   f.btnModeliserTESCALU.PerformClick()
+                   Ui.Repondre("R14", "OK")
+                   f.EnregistrersousToolStripMenuItem1.PerformClick()
+                   fichier = IO.Path.Combine(dossier, "R14", "R14.mdc")
+                   vus = {f.CbModèleTESCAL.Text, f.cbPlateauxTESCAL.Text, f.cbMailleBaseTESCAL.Text, "False False True False"}.Concat(Lignes(f)).ToArray()
+               End Sub)
+        Dim d = IO.Path.Combine(IO.Path.GetTempPath(), "enfant" & Guid.NewGuid().ToString("N"))
+        Assert.Equal(vus, ProcessusEnfant.Demarrer(d, "test:OuvrirPuisModeliser", fichier))
+    End Sub
+
+    ''' <summary>Dans le programme neuf d'un processus enfant : Ouvrir le devis donné en réponse, puis
+    ''' « Modéliser » ; les choix de la tour, les boutons actifs et le décompte sont vus.</summary>
+    Public Shared Sub OuvrirPuisModeliser()
+        Dim f = Programme.Form
+        f.OuvrirToolStripMenuItem1.PerformClick()
+        Ui.Messages.AddRange({f.CbModèleTESCAL.Text, f.cbPlateauxTESCAL.Text, f.cbMailleBaseTESCAL.Text, $"{f.btnFacade.Enabled} {f.btnTourLimon.Enabled} {f.btnTourAlu.Enabled} {f.btnSafeAccess.Enabled}"})
+        f.tabcontrol2.SelectTab("TabTourEscalier")
+        f.btnModeliserTESCALU.PerformClick()
+        Ui.Messages.AddRange(Lignes(f))
+    End Sub
+
+    <Fact>
+    Public Sub OuvrirRefaitLesTotauxEtLesMontants()
+        Programme.Demarrer()
+        Ui.Run(Sub()
+                   Dim f = Nouveau()
+                   Dim dossier = DossierDevis(f)
+                   Tour(f)
+                   Dim totaux = {f.txtPoidsTotal.Text, f.txtMontantTotal.Text}
+                   Ui.Repondre("R15", "OK")
+                   f.EnregistrersousToolStripMenuItem1.PerformClick()
+                   ' Le décompte modifié, ses totaux refaits, avant d'ouvrir celui enregistré.
+                   Ligne(f, "HMPOT20").Cells("Quantité").Value = 5
+                   Ui.Repondre(IO.Path.Combine(dossier, "R15", "R15.mdc"))
+                   f.OuvrirToolStripMenuItem1.PerformClick()
+                   Assert.Equal(totaux, {f.txtPoidsTotal.Text, f.txtMontantTotal.Text})
+                   ' Le prix relu est le texte enregistré ("20.50€"), lu dans la culture française.
+                   With Ligne(f, "HMPOT20")
+                       .Cells("Quantité").Value = 13
+                       Assert.Equal(266.5, .Cells("Montant").Value)
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EnregistrerApresOuvrirReecritLeFichier()
+        Programme.Demarrer()
+        Ui.Run(Sub()
+                   Dim f = Nouveau()
+                   Dim dossier = DossierDevis(f)
+                   TourAlu(f)
+                   f.TxtHauteuresca.Text = "6"
+                   Ui.Repondre("R16", "OK")
+                   f.EnregistrersousToolStripMenuItem1.PerformClick()
+                   Dim fichier = IO.Path.Combine(dossier, "R16", "R16.mdc")
+                   Nouveau()
+                   Ui.Repondre(fichier)
+                   f.OuvrirToolStripMenuItem1.PerformClick()
+                   f.TxtHauteuresca.Text = "9"
+                   Ui.Repondre("OK")
+                   f.EnregistrerToolStripMenuItem1.PerformClick()
+                   Assert.Equal({"Données sauvegardées"}, Ui.Messages)
+                   Assert.Equal("<text:9>", Sauve(fichier, "TxtHauteuresca"))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub QuitterFinitLeProgramme()
         Dim d = IO.Path.Combine(IO.Path.GetTempPath(), "enfant" & Guid.NewGuid().ToString("N"))
         Assert.Empty(ProcessusEnfant.Demarrer(d, "menu:QuitterToolStripMenuItem1"))
@@ -299,6 +378,29 @@ Public Class DevisTests
                        Assert.Equal(7.5, .Cells("PoidsT").Value)
                    End With
                    Assert.Equal((total - 12 * 9.5 + 7.5).ToString("0.00"), f.txtPoidsTotal.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChoisirUneReferenceDansLaNouvelleLigne()
+        Programme.Demarrer()
+        Ui.Run(Sub()
+                   Dim f = Nouveau()
+                   Tour(f)
+                   Dim g = f.GridDecompte, total = Double.Parse(f.txtPoidsTotal.Text)
+                   ' Clic dans la nouvelle ligne, choix dans la liste, puis clic sur une autre ligne.
+                   g.CurrentCell = g.Rows(g.NewRowIndex).Cells("Référence")
+                   g.BeginEdit(False)
+                   CType(g.EditingControl, ComboBox).SelectedValue = "HMTUBAMA"
+                   g.CurrentCell = g.Rows(0).Cells("Quantité")
+                   Application.DoEvents()
+                   With Ligne(f, "HMTUBAMA")
+                       Assert.Equal("Tube amarrage", .Cells("Désignation").Value)
+                       Assert.Equal(12.5, .Cells("PrixU").Value)
+                       .Cells("Quantité").Value = 2
+                       Assert.Equal(8.0, .Cells("PoidsT").Value)
+                   End With
+                   Assert.Equal((total + 8).ToString("0.00"), f.txtPoidsTotal.Text)
                End Sub)
     End Sub
 

@@ -52,7 +52,8 @@ Public Module ProcessusEnfant
 
     ''' <summary>Côté enfant : args = fichier des messages, adresse du site, réponses. Au lieu du site,
     ''' « menu:Nom » démarre le programme derrière le contrôle (Programme.Demarrer) et clique l'élément de
-    ''' menu Nom de la fenêtre ; s'il ne finit pas le programme, « (toujours ouvert) » est vu.</summary>
+    ''' menu Nom de la fenêtre ; s'il ne finit pas le programme, « (toujours ouvert) » est vu. « test:Nom »
+    ''' l'y démarre de même puis appelle DevisTests.Nom, qui ajoute aux messages ce qu'il voit.</summary>
     Public Sub Main(args() As String)
         If args(1) <> "" Then MultiDEC.My.MySettings.Default.SiteMiseAJour = args(1)
         ' End arrête le processus : les messages sont écrits à sa sortie.
@@ -62,6 +63,11 @@ Public Module ProcessusEnfant
             Programme.Demarrer()
             Ui.Run(Sub() CType(GetType(frmParam).GetProperty(args(1).Substring(5), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(Programme.Form), ToolStripMenuItem).PerformClick())
             Ui.Messages.Add("(toujours ouvert)")
+            Return
+        End If
+        If args(1).StartsWith("test:") Then
+            Programme.Demarrer()
+            Ui.Run(Sub() GetType(DevisTests).GetMethod(args(1).Substring(5)).Invoke(Nothing, Nothing))
             Return
         End If
         Ui.Run(Sub() GetType(frmParam).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
