@@ -203,13 +203,17 @@ Public Class DevisTests
                    Tour(f)
                    f.txtChantier.Text = "Gare"
                    Dim decompte = Lignes(f), entites = f.CurrentDocument.myDoc.Model.Entities.Count
+                   Dim totaux = {f.txtPoidsTotal.Text, f.txtMontantTotal.Text}
                    Ui.Repondre("R12", "OK")
                    f.EnregistrersousToolStripMenuItem1.PerformClick()
-                   ' Un autre devis de tour, vide, avant d'ouvrir celui-ci.
+                   ' Le décompte modifié (ses totaux refaits), puis un autre devis de tour, vide, avant
+                   ' d'ouvrir celui-ci.
+                   Ligne(f, "HMPOT20").Cells("Quantité").Value = 5
                    Nouveau()
                    TourAlu(f)
                    f.TxtHauteuresca.Clear()
-                   Ui.Repondre(IO.Path.Combine(dossier, "R12", "R12.mdc"))
+                   Dim fichier = IO.Path.Combine(dossier, "R12", "R12.mdc")
+                   Ui.Repondre(fichier)
                    f.OuvrirToolStripMenuItem1.PerformClick()
                    Assert.Empty(Ui.Messages)
                    Assert.Equal("R12", f.txtRefDecompte.Text)
@@ -218,6 +222,19 @@ Public Class DevisTests
                    Assert.Contains("tabTourEscalier", Onglets(f))
                    Assert.Equal(decompte, Lignes(f))
                    Assert.Equal(entites, f.CurrentDocument.myDoc.Model.Entities.Count)
+                   ' Les totaux, non enregistrés, sont refaits pour le décompte ouvert.
+                   Assert.Equal(totaux, {f.txtPoidsTotal.Text, f.txtMontantTotal.Text})
+                   ' Le prix relu est le texte enregistré ("20.50€"), lu dans la culture française.
+                   With Ligne(f, "HMPOT20")
+                       .Cells("Quantité").Value = 13
+                       Assert.Equal(266.5, .Cells("Montant").Value)
+                   End With
+                   ' Enregistrer réécrit le fichier ouvert (chemin du dialogue, séparé par "/").
+                   f.TxtHauteuresca.Text = "9"
+                   Ui.Repondre("OK")
+                   f.EnregistrerToolStripMenuItem1.PerformClick()
+                   Assert.Equal({"Données sauvegardées"}, Ui.Messages)
+                   Assert.Equal("<text:9>", Sauve(fichier, "TxtHauteuresca"))
                End Sub)
     End Sub
 
@@ -286,51 +303,6 @@ Public Class DevisTests
         f.tabcontrol2.SelectTab("TabTourEscalier")
         f.btnModeliserTESCALU.PerformClick()
         Ui.Messages.AddRange(Lignes(f))
-    End Sub
-
-    <Fact>
-    Public Sub OuvrirRefaitLesTotauxEtLesMontants()
-        Programme.Demarrer()
-        Ui.Run(Sub()
-                   Dim f = Nouveau()
-                   Dim dossier = DossierDevis(f)
-                   Tour(f)
-                   Dim totaux = {f.txtPoidsTotal.Text, f.txtMontantTotal.Text}
-                   Ui.Repondre("R15", "OK")
-                   f.EnregistrersousToolStripMenuItem1.PerformClick()
-                   ' Le décompte modifié, ses totaux refaits, avant d'ouvrir celui enregistré.
-                   Ligne(f, "HMPOT20").Cells("Quantité").Value = 5
-                   Ui.Repondre(IO.Path.Combine(dossier, "R15", "R15.mdc"))
-                   f.OuvrirToolStripMenuItem1.PerformClick()
-                   Assert.Equal(totaux, {f.txtPoidsTotal.Text, f.txtMontantTotal.Text})
-                   ' Le prix relu est le texte enregistré ("20.50€"), lu dans la culture française.
-                   With Ligne(f, "HMPOT20")
-                       .Cells("Quantité").Value = 13
-                       Assert.Equal(266.5, .Cells("Montant").Value)
-                   End With
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub EnregistrerApresOuvrirReecritLeFichier()
-        Programme.Demarrer()
-        Ui.Run(Sub()
-                   Dim f = Nouveau()
-                   Dim dossier = DossierDevis(f)
-                   TourAlu(f)
-                   f.TxtHauteuresca.Text = "6"
-                   Ui.Repondre("R16", "OK")
-                   f.EnregistrersousToolStripMenuItem1.PerformClick()
-                   Dim fichier = IO.Path.Combine(dossier, "R16", "R16.mdc")
-                   Nouveau()
-                   Ui.Repondre(fichier)
-                   f.OuvrirToolStripMenuItem1.PerformClick()
-                   f.TxtHauteuresca.Text = "9"
-                   Ui.Repondre("OK")
-                   f.EnregistrerToolStripMenuItem1.PerformClick()
-                   Assert.Equal({"Données sauvegardées"}, Ui.Messages)
-                   Assert.Equal("<text:9>", Sauve(fichier, "TxtHauteuresca"))
-               End Sub)
     End Sub
 
     <Fact>
