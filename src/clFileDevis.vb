@@ -69,6 +69,8 @@ Public Class clFileDevis
             End Using
 
         Catch ex As Exception
+            ' The caller reports the failure, so the quote is not shown as saved.
+            Throw
         End Try
     End Sub
     Sub OpenFile(ByVal pFileName As String, ByVal ParentForm As frmParam)
@@ -262,7 +264,7 @@ Public Class clFileDevis
                 ' must still have that column at the same position.
                 Dim tmpCol As Integer = buffer.Split(New Char() {"|"c})(0).Split(New Char() {":"c})(1)
                 Dim tmpValue As String
-                tmpValue = buffer.Split(New Char() {"|"c})(1).Split(New Char() {":"c})(1)
+                tmpValue = buffer.Split(New Char() {"|"c}, 2)(1).Split(New Char() {":"c}, 2)(1)
                 ' This drops the closing ">" of the value field.
                 tmpValue = tmpValue.Substring(0, tmpValue.Length - 1)
                 With tmpdr.Cells.Item(tmpCol)

@@ -786,7 +786,7 @@ Public Class clMiseenplan
             InsereTexte(myStructure.LongueurTotale.ToString("0.0 m"), 3 * echKfact, New gPoint(218.5 * echKfact, 27 - (6 * i)), Color.Blue, 24 * echKfact)
             InsereTexte(OuiNon(myStructure.PontLevis), 3 * echKfact, New gPoint(236 * echKfact, 27 - (6 * i)), Color.Blue, 24 * echKfact)
             If myStructure.eMove Then
-                InsereTexte("Motorisé e-Mov", 3 * echKfact, New gPoint(253.5 * echKfact, 27 - (6 * i)), Color.Blue, 4 * echKfact)
+                InsereTexte("Motorisé e-Mov", 3 * echKfact, New gPoint(253.5 * echKfact, 27 - (6 * i)), Color.Blue, 48 * echKfact)
 
             Else
                 InsereTexte("Roues libres", 3 * echKfact, New gPoint(253.5 * echKfact, 27 - (6 * i)), Color.Blue, 48 * echKfact)
@@ -927,11 +927,13 @@ Public Class clMiseenplan
             printer.PrintOut()
             myDoc.LastPDF = printer.DocumentName
             ' Opens the exported file with the program Windows associates with it.
-            System.Diagnostics.Process.Start(printer.DocumentName, 3)
+            System.Diagnostics.Process.Start(printer.DocumentName)
 
 
         End If
         frmParam.Cursor = Cursors.Default
+        ' True when the plan was exported, False when the dialog was cancelled.
+        Return str <> ""
 
     End Function
 

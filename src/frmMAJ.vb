@@ -102,9 +102,15 @@ Public Class frmMAJ
 
 
     End Sub
-    Private Sub client_DownloadCompleted() Handles myWebClient.DownloadFileCompleted
+    Private Sub client_DownloadCompleted(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs) Handles myWebClient.DownloadFileCompleted
         Try
             Me.ProgressBar1.Value = ProgressBar1.Minimum
+            ' Un téléchargement en erreur ou annulé arrête la mise à jour : rien n'est traité.
+            If e.Error IsNot Nothing OrElse e.Cancelled Then
+                MessageBox.Show("Téléchargement Echoué !")
+                Me.txtConsole.Text &= "Téléchargement Echoué !" + vbCrLf
+                Exit Sub
+            End If
             Me.txtConsole.Text &= "Téléchargement Terminé !" + vbCrLf
             If FileAttente.Count > 0 Then
                 Me.DownloadFile(Me.FileAttente.Pop)
@@ -188,6 +194,7 @@ Public Class frmMAJ
 
             Catch ex As Exception
                 Me.txtConsole.Text &= "Echec décompression de l'archive fc_lite" + vbCrLf
+                Return False
             End Try
             If (IO.File.Exists(IO.Path.GetTempPath & "fc_lite\setup.exe")) Then
                 Me.txtConsole.Text &= "Lancement de l'installation" + vbCrLf

@@ -51,14 +51,15 @@ Public Class frmSaveCSV
         ' Ajoutez une initialisation quelconque après l'appel InitializeComponent().
 
         CheckedListBox1.Items.Clear()
-        ReadParam(IniDbfileName)
-
+        ' myDs is set before ReadParam, which checks the saved names against the table's columns.
         myDs = pDS
+        ReadParam(IniDbfileName)
 
         'remplie liste avec colonnes
         For Each col As DataColumn In myDs.Tarif.Columns
-            ' Columns whose caption contains "Prix" are never offered for export.
-            If Not col.Caption.Contains("Prix") Then
+            ' Columns whose caption contains "Prix" are never offered for export; the Contains test
+            ' stops a column restored by ReadParam from being listed twice.
+            If Not col.Caption.Contains("Prix") And Not CheckedListBox1.Items.Contains(col.Caption) Then
                 CheckedListBox1.Items.Add(col.Caption)
             End If
         Next
@@ -119,7 +120,7 @@ Public Class frmSaveCSV
                 ' A DBNull cell gives an empty field, so every line keeps the same number of
                 ' separators as the header.
                 If Not IsDBNull(ligne.Cells(item).Value) Then
-                    ligneText &= ligne.Cells(item).Value
+                    ligneText &= ChampCSV(CStr(ligne.Cells(item).Value))
                 Else
                     ligneText += ""
                 End If
@@ -152,7 +153,7 @@ Public Class frmSaveCSV
                     ligneText += ";"
                 End If
                 If Not IsDBNull(ligne.Item(item)) Then
-                    ligneText += ligne.Item(item).ToString
+                    ligneText += ChampCSV(ligne.Item(item).ToString)
                 Else
                     ligneText += ""
                 End If
@@ -162,6 +163,17 @@ Public Class frmSaveCSV
             pFile.WriteLine(ligneText)
         Next
     End Sub
+
+    ''' <summary>
+    ''' A value holding a ";", a quote or a line break is written between quotes, its quotes doubled,
+    ''' so the fields of its line stay in their columns.
+    ''' </summary>
+    Private Function ChampCSV(ByVal pValeur As String) As String
+        If pValeur IsNot Nothing AndAlso pValeur.IndexOfAny({";"c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            Return """" & pValeur.Replace("""", """""") & """"
+        End If
+        Return pValeur
+    End Function
 
     Private Sub SaveParam(ByVal pFilename As String)
         ' False overwrites the file. Every item is written in list order, checked or not, e.g.
@@ -188,7 +200,7 @@ Public Class frmSaveCSV
                     ' Each line is expected in the "Name;X" or "Name;" form that SaveParam writes.
                     ligne = paramFile.ReadLine.Split(";")
 
-                    If Not IsNothing(frmParam.GridDecompte.Columns(ligne(0))) Then
+                    If If(IsNothing(myDs), Not IsNothing(frmParam.GridDecompte.Columns(ligne(0))), myDs.Tarif.Columns.Contains(ligne(0))) Then
                         CheckedListBox1.Items.Add(ligne(0), (ligne(1) = "X"))
                     End If
                 Loop

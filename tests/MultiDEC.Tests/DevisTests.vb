@@ -136,9 +136,9 @@ Public Class DevisTests
         Ui.Run(Sub()
                    Dim f = Nouveau()
                    f.txtRefDecompte.Text = "ABC"
-                   Dim avant = Now.ToString("yyyyMMddhhmm")
+                   Dim avant = Now.ToString("yyyyMMddHHmm")
                    f.btnNumAuto.PerformClick()
-                   Assert.Contains(f.txtRefDecompte.Text, {avant, Now.ToString("yyyyMMddhhmm")})
+                   Assert.Contains(f.txtRefDecompte.Text, {avant, Now.ToString("yyyyMMddHHmm")})
                    Assert.Equal(f.txtRefDecompte.Text, f.CurrentDocument.NumEtude)
                End Sub)
     End Sub
@@ -202,6 +202,7 @@ Public Class DevisTests
                    Dim dossier = DossierDevis(f)
                    Tour(f)
                    f.txtChantier.Text = "Gare"
+                   Ligne(f, "HMPOT20").Cells("Désignation").Value = "Poteau 2m00 : lot 1/2"
                    Dim decompte = Lignes(f), entites = f.CurrentDocument.myDoc.Model.Entities.Count
                    Dim totaux = {f.txtPoidsTotal.Text, f.txtMontantTotal.Text}
                    Ui.Repondre("R12", "OK")
@@ -221,6 +222,7 @@ Public Class DevisTests
                    Assert.Equal("5", f.TxtHauteuresca.Text)
                    Assert.Contains("tabTourEscalier", Onglets(f))
                    Assert.Equal(decompte, Lignes(f))
+                   Assert.Equal("Poteau 2m00 : lot 1/2", Ligne(f, "HMPOT20").Cells("Désignation").Value)
                    Assert.Equal(entites, f.CurrentDocument.myDoc.Model.Entities.Count)
                    ' Les totaux, non enregistrés, sont refaits pour le décompte ouvert.
                    Assert.Equal(totaux, {f.txtPoidsTotal.Text, f.txtMontantTotal.Text})
@@ -435,6 +437,44 @@ Public Class DevisTests
         Assert.Contains("12;HMPOT20", csv)
         Assert.Equal({"Quantité;X", "Référence;X"}, IO.File.ReadAllLines(ini).Take(2))
         Assert.Equal({"Quantité", "Référence"}, ordre)
+    End Sub
+
+    <Fact>
+    Public Sub ExporterLeTarifEnCsvRetrouveSesColonnes()
+        Programme.Demarrer()
+        Dim fichier = IO.Path.Combine(IO.Path.GetTempPath(), "csv", "tarif.csv")
+        Dim ini = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "MultiDEC", "paramexpdb.ini")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(fichier))
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(ini))
+        IO.File.Delete(ini)
+        Dim colonnes As String() = Nothing, cochees As String() = Nothing
+        Ui.Run(Sub()
+                   Dim f = Programme.Form
+                   Ui.Repondre(New Action(Of Form)(Sub(m)
+                                                       Dim c = CType(m, frmSaveCSV).CheckedListBox1
+                                                       c.SetItemChecked(c.Items.IndexOf("Référence"), True)
+                                                       c.SetItemChecked(c.Items.IndexOf("Famille"), True)
+                                                       c.SelectedIndex = c.Items.IndexOf("Famille")
+                                                       Do While c.SelectedIndex > 0
+                                                           CType(m, frmSaveCSV).btnUP.PerformClick()
+                                                       Loop
+                                                       m.BeginInvoke(New Action(AddressOf CType(m, frmSaveCSV).btnOK.PerformClick))
+                                                   End Sub), fichier, "OK")
+                   f.ExporterToolStripMenuItem1.PerformClick()
+                   Assert.Equal({"Export terminé !"}, Ui.Messages)
+                   ' Rouvert : chaque colonne de la table une fois, dans l'ordre et avec les coches de l'export.
+                   Ui.Repondre(New Action(Of Form)(Sub(m)
+                                                       Dim c = CType(m, frmSaveCSV).CheckedListBox1
+                                                       colonnes = c.Items.Cast(Of String).ToArray()
+                                                       cochees = c.CheckedItems.Cast(Of String).ToArray()
+                                                       m.Close()
+                                                   End Sub))
+                   f.ExporterToolStripMenuItem1.PerformClick()
+               End Sub)
+        IO.File.Delete(ini) ' les autres exports du tarif partent sans réglages
+        Assert.Equal("Famille;Référence", IO.File.ReadAllLines(fichier)(0))
+        Assert.Equal({"Famille", "Référence", "RefClient", "Désignation", "Poids U", "Classement"}, colonnes)
+        Assert.Equal({"Famille", "Référence"}, cochees)
     End Sub
 
     ''' <summary>

@@ -56,6 +56,18 @@ Public Class MiseAJourTests
             Assert.Equal(IO.File.ReadAllText(IO.Path.Combine(site.Dossier, "GENERIC.lic")), IO.File.ReadAllText(IO.Path.GetTempPath() & "GENERIC.lic"))
             Assert.Equal({Echec}, Ui.Messages.ToArray())
         End Using
+        ' Site injoignable : l'échec du téléchargement est dit, et la mise à jour ne se poursuit pas.
+        MultiDEC.My.MySettings.Default.SiteMiseAJour = "http://127.0.0.1:" & SiteMAJ.PortLibre() & "/"
+        IO.File.Delete(IO.Path.GetTempPath() & "GENERIC.lic")
+        Dim console As String = Nothing
+        Ui.Repondre(New Action(Of Form)(Sub(m)
+                                            Dim maj = Application.OpenForms.OfType(Of frmMAJ)().Last()
+                                            AttendMAJ()(m)
+                                            console = maj.txtConsole.Text
+                                        End Sub))
+        Ui.Run(Sub() Programme.Form.ToolStripMenuTéléchargerMaj.PerformClick())
+        Assert.Equal({Echec}, Ui.Messages.ToArray())
+        Assert.DoesNotContain("Début de Mise à jour", console)
     End Sub
 
     ''' <summary>Dossier neuf d'un processus enfant ; File Converter Lite y est installé si pFCLite.</summary>
