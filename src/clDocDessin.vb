@@ -367,36 +367,35 @@ Public Class clDocDessin
 
         ' An empty reference inserts nothing and shows no message.
         If pReference = "" Then Exit Sub
-        Using Block As New vdInsert
-            Block.SetUnRegisterDocument(Me.myDoc)
-            Block.setDocumentDefaults()
-            Block.Block = myDoc.Blocks.FindName(pReference)
-            ' The block is not in the library, so nothing is inserted and the selection is left
-            ' unchanged.
-            If IsNothing(Block.Block) Then
-                MsgBox("Votre bibliothèque ne contient pas le bloc " & pReference & ".
+        Dim Block As New vdInsert
+        Block.SetUnRegisterDocument(Me.myDoc)
+        Block.setDocumentDefaults()
+        Block.Block = myDoc.Blocks.FindName(pReference)
+        ' The block is not in the library, so nothing is inserted and the selection is left
+        ' unchanged.
+        If IsNothing(Block.Block) Then
+            MsgBox("Votre bibliothèque ne contient pas le bloc " & pReference & ".
 Veuillez mettre à jour votre licence", MsgBoxStyle.Critical, "Erreur, l'element n'a pas pu être inséré")
-                Exit Sub
-            End If
-            If IsNothing(pColor) Then
-                ' Colouring changes the block definition, not this insert. Every insert of the
-                ' same reference, already placed or placed later, takes the new colour.
-                CheckColor(Block.Block)
-            Else
-                ColoreBlock(Block.Block, New vdColor(CType(pColor, Color)))
-            End If
-            Block.InsertionPoint = New gPoint(pPosX, pPosY, pPosZ)
-            Block.ExtrusionVector = New Vector(pVecX, pVecY, pVecZ)
-            Block.CreateDefaultAttributes()
-            Block.Label = pLabel
-            Block.TransparencyMethod = vdFigure.TransparencyMethodEnum.handleFigureTranspacency
-            Block.Update()
-            If Not IsNothing(pSelection) Then
-                pSelection.AddItem(DirectCast(Block, vdFigure))
-            End If
-            myDoc.Model.Entities.AddItem(DirectCast(Block, vdFigure))
-            myDoc.Model.Entities.Update()
-        End Using
+            Exit Sub
+        End If
+        If IsNothing(pColor) Then
+            ' Colouring changes the block definition, not this insert. Every insert of the
+            ' same reference, already placed or placed later, takes the new colour.
+            CheckColor(Block.Block)
+        Else
+            ColoreBlock(Block.Block, New vdColor(CType(pColor, Color)))
+        End If
+        Block.InsertionPoint = New gPoint(pPosX, pPosY, pPosZ)
+        Block.ExtrusionVector = New Vector(pVecX, pVecY, pVecZ)
+        Block.CreateDefaultAttributes()
+        Block.Label = pLabel
+        Block.TransparencyMethod = vdFigure.TransparencyMethodEnum.handleFigureTranspacency
+        Block.Update()
+        If Not IsNothing(pSelection) Then
+            pSelection.AddItem(DirectCast(Block, vdFigure))
+        End If
+        myDoc.Model.Entities.AddItem(DirectCast(Block, vdFigure))
+        myDoc.Model.Entities.Update()
     End Sub
 
     Private Sub CheckColor(ByRef pBlock As vdBlock)
@@ -520,29 +519,26 @@ Veuillez mettre à jour votre licence", MsgBoxStyle.Critical, "Erreur, l'element
         With Me.myDoc
             ' This works on whatever entity was added last, so call it straight after inserting
             ' the part to transform. The last entity must be a vdInsert for the cast to succeed.
-            Using ent As vdInsert = .Model.Entities.Last
-                Using AxePt As New gPoint(PosX, PosY, PosZ)
-                    .CommandAction.CmdRotate3d(Axe, ent, AxePt, Angle)
-                End Using
+            Dim ent As vdInsert = .Model.Entities.Last
+            Using AxePt As New gPoint(PosX, PosY, PosZ)
+                .CommandAction.CmdRotate3d(Axe, ent, AxePt, Angle)
             End Using
         End With
     End Sub
 
     Public Sub RotateLastOnInsPt(Axe As String, Angle As Double)
         With Me.myDoc
-            Using ent As vdInsert = .Model.Entities.Last
-                .CommandAction.CmdRotate3d(Axe, ent, ent.InsertionPoint, Angle)
-            End Using
+            Dim ent As vdInsert = .Model.Entities.Last
+            .CommandAction.CmdRotate3d(Axe, ent, ent.InsertionPoint, Angle)
         End With
     End Sub
 
     Public Sub MoveLastElement(PosX As Double, PosY As Double, PosZ As Double, ToPosX As Double, ToPosY As Double, ToPosZ As Double)
         With Me.myDoc
-            Using ent As vdInsert = .Model.Entities.Last
-                Using FromPt As New gPoint(PosX, PosY, PosZ)
-                    Using ToPt As New gPoint(ToPosX, ToPosY, ToPosZ)
-                        .CommandAction.CmdMove(ent, FromPt, ToPt)
-                    End Using
+            Dim ent As vdInsert = .Model.Entities.Last
+            Using FromPt As New gPoint(PosX, PosY, PosZ)
+                Using ToPt As New gPoint(ToPosX, ToPosY, ToPosZ)
+                    .CommandAction.CmdMove(ent, FromPt, ToPt)
                 End Using
             End Using
         End With
@@ -551,29 +547,28 @@ Veuillez mettre à jour votre licence", MsgBoxStyle.Critical, "Erreur, l'element
     Public Sub MirrorLastElement(PosX As Double, PosY As Double, PosZ As Double, Axe As String, pkeep As String, ByRef pSelection As vdSelection)
         With Me.myDoc
             Console.WriteLine("Nombre entités avant {0}", .Model.Entities.Count)
-            Using ent As vdInsert = .Model.Entities.Last
-                Dim pt1 As New gPoint(PosX, PosY, PosZ)
-                Dim pt2 As gPoint
+            Dim ent As vdInsert = .Model.Entities.Last
+            Dim pt1 As New gPoint(PosX, PosY, PosZ)
+            Dim pt2 As gPoint
 
-                Select Case Axe
-                    Case Is = "X"
-                        ' The second point lies one unit from pt1 along the chosen axis, which
-                        ' sets the mirror line through pt1. Any value other than X or Y mirrors
-                        ' about Z.
-                        pt2 = New gPoint(PosX + 1, PosY, PosZ)
-                    Case Is = "Y"
-                        pt2 = New gPoint(PosX, PosY + 1, PosZ)
-                    Case Else
-                        pt2 = New gPoint(PosX, PosY, PosZ + 1)
-                End Select
-                .CommandAction.CmdMirror(ent, pt1, pt2, pkeep)
-                Console.WriteLine("Nombre entités après {0}", .Model.Entities.Count)
-                ' With "yes" the original is kept and the mirrored copy becomes the last entity,
-                ' so that copy is what goes into the selection.
-                If pkeep = "yes" Then pSelection.Add(.Model.Entities.Last)
-                pt1.Dispose()
-                pt2.Dispose()
-            End Using
+            Select Case Axe
+                Case Is = "X"
+                    ' The second point lies one unit from pt1 along the chosen axis, which
+                    ' sets the mirror line through pt1. Any value other than X or Y mirrors
+                    ' about Z.
+                    pt2 = New gPoint(PosX + 1, PosY, PosZ)
+                Case Is = "Y"
+                    pt2 = New gPoint(PosX, PosY + 1, PosZ)
+                Case Else
+                    pt2 = New gPoint(PosX, PosY, PosZ + 1)
+            End Select
+            .CommandAction.CmdMirror(ent, pt1, pt2, pkeep)
+            Console.WriteLine("Nombre entités après {0}", .Model.Entities.Count)
+            ' With "yes" the original is kept and the mirrored copy becomes the last entity,
+            ' so that copy is what goes into the selection.
+            If pkeep = "yes" Then pSelection.Add(.Model.Entities.Last)
+            pt1.Dispose()
+            pt2.Dispose()
         End With
     End Sub
 
@@ -584,38 +579,37 @@ Veuillez mettre à jour votre licence", MsgBoxStyle.Critical, "Erreur, l'element
                          ByRef pSelection As vdSelection,
                          Optional pLabel As String = "",
                          Optional pTextSize As Double = 0.3)
-        Using acDimension As New vdDimension(myDoc)
-            acDimension.PenColor = New vdColor(Global.System.Drawing.Color.Blue)
-            acDimension.PenWidth = 0
-            acDimension.dimType = VdConstDimType.dimAligned
-            acDimension.Label = pLabel
-            acDimension.DefPoint1 = dimPt1
-            acDimension.DefPoint2 = dimPt2
-            acDimension.LinePosition = dimPt3
-            acDimension.TextHeight = pTextSize
-            acDimension.ArrowSize = 0.25
-            ' The plane sets the dimension normal. Reversing the letters flips the normal, so the
-            ' dimension is seen from the other side. An unknown plane keeps the default extrusion.
-            Select Case Plan.ToUpper
-                Case Is = "XY"
-                    acDimension.ExtrusionVector = New Vector(0, 0, 1)
-                Case Is = "YX"
-                    acDimension.ExtrusionVector = New Vector(0, 0, -1)
-                Case Is = "XZ"
-                    acDimension.ExtrusionVector = New Vector(0, 1, 0)
-                Case Is = "ZX"
-                    acDimension.ExtrusionVector = New Vector(0, -1, 0)
-                Case Is = "YZ"
-                    acDimension.ExtrusionVector = New Vector(-1, 0, 0)
-                Case Is = "ZY"
-                    acDimension.ExtrusionVector = New Vector(1, 0, 0)
-            End Select
-            ' The dimension goes into the active layout, which is the model when OpenBibli has
-            ' run. PurgeCote can therefore find it there.
-            myDoc.ActionLayout.Entities.AddItem(DirectCast(acDimension, vdFigure))
-            myDoc.ActionDrawFigure(acDimension)
-            If Not IsNothing(pSelection) Then pSelection.Add(acDimension)
-        End Using
+        Dim acDimension As New vdDimension(myDoc)
+        acDimension.PenColor = New vdColor(Global.System.Drawing.Color.Blue)
+        acDimension.PenWidth = 0
+        acDimension.dimType = VdConstDimType.dimAligned
+        acDimension.Label = pLabel
+        acDimension.DefPoint1 = dimPt1
+        acDimension.DefPoint2 = dimPt2
+        acDimension.LinePosition = dimPt3
+        acDimension.TextHeight = pTextSize
+        acDimension.ArrowSize = 0.25
+        ' The plane sets the dimension normal. Reversing the letters flips the normal, so the
+        ' dimension is seen from the other side. An unknown plane keeps the default extrusion.
+        Select Case Plan.ToUpper
+            Case Is = "XY"
+                acDimension.ExtrusionVector = New Vector(0, 0, 1)
+            Case Is = "YX"
+                acDimension.ExtrusionVector = New Vector(0, 0, -1)
+            Case Is = "XZ"
+                acDimension.ExtrusionVector = New Vector(0, 1, 0)
+            Case Is = "ZX"
+                acDimension.ExtrusionVector = New Vector(0, -1, 0)
+            Case Is = "YZ"
+                acDimension.ExtrusionVector = New Vector(-1, 0, 0)
+            Case Is = "ZY"
+                acDimension.ExtrusionVector = New Vector(1, 0, 0)
+        End Select
+        ' The dimension goes into the active layout, which is the model when OpenBibli has
+        ' run. PurgeCote can therefore find it there.
+        myDoc.ActionLayout.Entities.AddItem(DirectCast(acDimension, vdFigure))
+        myDoc.ActionDrawFigure(acDimension)
+        If Not IsNothing(pSelection) Then pSelection.Add(acDimension)
     End Sub
 
 #End Region

@@ -453,9 +453,7 @@ Public Class clFacade2020
 	Public Function CalculeLongueurObtenue() As Double
 		CalculeLongueurObtenue = 0
 		For Each oMaille As clMaille In Mailles
-			Using oMaille
-				CalculeLongueurObtenue += oMaille.Longueur
-			End Using
+			CalculeLongueurObtenue += oMaille.Longueur
 		Next
 	End Function
 

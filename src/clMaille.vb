@@ -90,9 +90,8 @@ Public Class clMaille
             Return Cells(0).Value.ToString.Replace("m", ".")
         End Get
         Set(value As Double)
-            Using nCell As DataGridViewComboBoxCell = Cells(0)
-                Cells(0).Value = value.ToString("0.00").Replace(".", "m")
-            End Using
+            Dim nCell As DataGridViewComboBoxCell = Cells(0)
+            Cells(0).Value = value.ToString("0.00").Replace(".", "m")
         End Set
     End Property
 
@@ -120,9 +119,8 @@ Public Class clMaille
     ''' </summary>
     Public Property TypeMaille As eTypeMaille
         Get
-            Using cMaille As DataGridViewComboBoxCell = GetCell("Type")
-                Return cMaille.Items.IndexOf(cMaille.Value)
-            End Using
+            Dim cMaille As DataGridViewComboBoxCell = GetCell("Type")
+            Return cMaille.Items.IndexOf(cMaille.Value)
         End Get
         Set(value As eTypeMaille)
             GetCell("Type").Value = value.ToString

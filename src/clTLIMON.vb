@@ -110,17 +110,16 @@ Public Class clTLIMON
     ''' </summary>
     Private Sub InverseDiago()
 
-        Using aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
-            Using SizeDiago As gPoint = clPorteLimon.elementsize(aInsert)
-                Console.WriteLine((aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2)
-                Console.WriteLine((aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2)
+        Dim aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
+        Using SizeDiago As gPoint = clPorteLimon.elementsize(aInsert)
+            Console.WriteLine((aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2)
+            Console.WriteLine((aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2)
 
-                If SizeDiago.x = 0 Then
-                    myDocument.myDoc.CommandAction.CmdMirror(aInsert, New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2), New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2 - 1), "no")
-                ElseIf SizeDiago.y = 0 Then
-                    myDocument.myDoc.CommandAction.CmdMirror(aInsert, New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2), New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2 - 1, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2), "no")
-                End If
-            End Using
+            If SizeDiago.x = 0 Then
+                myDocument.myDoc.CommandAction.CmdMirror(aInsert, New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2), New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2 - 1), "no")
+            ElseIf SizeDiago.y = 0 Then
+                myDocument.myDoc.CommandAction.CmdMirror(aInsert, New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2), New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2 - 1, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2), "no")
+            End If
         End Using
         myDocument.myDoc.GetGripSelection.RemoveAll()
         myDocument.myDoc.Redraw(True)
@@ -130,16 +129,14 @@ Public Class clTLIMON
     ''' The 0.5 m step matches the rail spacing used throughout.
     ''' </summary>
     Private Sub MonteElement()
-        Using aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
-            myDocument.myDoc.CommandAction.CmdMove(aInsert, New gPoint(0, 0, 0), New gPoint(0, 0, 0.5))
-        End Using
+        Dim aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
+        myDocument.myDoc.CommandAction.CmdMove(aInsert, New gPoint(0, 0, 0), New gPoint(0, 0, 0.5))
         myDocument.myDoc.GetGripSelection.RemoveAll()
         myDocument.myDoc.Redraw(True)
     End Sub
     Private Sub DescendElement()
-        Using aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
-            myDocument.myDoc.CommandAction.CmdMove(aInsert, New gPoint(0, 0, 0), New gPoint(0, 0, -0.5))
-        End Using
+        Dim aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
+        myDocument.myDoc.CommandAction.CmdMove(aInsert, New gPoint(0, 0, 0), New gPoint(0, 0, -0.5))
         myDocument.myDoc.GetGripSelection.RemoveAll()
         myDocument.myDoc.Redraw(True)
     End Sub
@@ -177,9 +174,8 @@ Public Class clTLIMON
     ''' such as TrouvePlinthe.
     ''' </summary>
     Private Sub SupprimeItem()
-        Using aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
-            aInsert.visibility = vdPrimaries.vdFigure.VisibilityEnum.Invisible
-        End Using
+        Dim aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
+        aInsert.visibility = vdPrimaries.vdFigure.VisibilityEnum.Invisible
         myDocument.myDoc.GetGripSelection.RemoveAll()
         myDocument.myDoc.Redraw(True)
     End Sub
