@@ -286,7 +286,7 @@ Public Class clFacade2020
 			If GetStructureFacade.HauteurPlancher < GetStructureFacade.myStructure.S2.HauteurPlancher Then
 				If GetStructureFacade.myStructure.S2.myFacade.LastMaille.Longueur <> GetStructureFacade.Largeur Then
 					Jonctions(0).files(0).MajHauteurFile(GetStructureFacade.myStructure.S2.HauteurTotale)
-					Jonctions(0).files(1).MajHauteurFile(GetStructureFacade.myStructure.S3.HauteurTotale)
+					Jonctions(0).files(1).MajHauteurFile(GetStructureFacade.myStructure.S2.HauteurTotale)
 				Else
 					Jonctions(0).files(0).MajHauteurFile(GetStructureFacade.myStructure.S2.HauteurTotale)
 				End If

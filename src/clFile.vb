@@ -45,6 +45,7 @@ Public Class clFile
 
     Public Sub CreateFile(pHauteurFile As Double)
         Dim CurrentHeight As Double = 0
+        vDecZ = 0
         'Création du socle si pas déja créé
         vRefSocle = "HMSOCREG"
         ' The wedge sits 0.33 below ground, under the base.
@@ -56,8 +57,8 @@ Public Class clFile
                                            Facade.GetStructureFacade.myStructure.GetTypeSecuInt <> ClModele.eTypeGC.Sans, Facade.GetStructureFacade.chkPot3m.Checked, 0)
 
 
-        ' After "HMEMB", vDecZ becomes 0.035 and lifts every later element. It is a field that
-        ' CreateFile never resets, so a rebuild keeps it.
+        ' After "HMEMB", vDecZ becomes 0.035 and lifts every later element. CreateFile resets it,
+        ' so a rebuild places "HMEMB" on the base again.
         For Each RefPot As String In vDepart.Poteaux
             InsertElement(RefPot, PosX, PosY, CurrentHeight + vDecZ, 0, -1, 0, NomModule)
             If RefPot = "HMEMB" Then

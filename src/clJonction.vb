@@ -35,10 +35,10 @@ Public Class clJonction
                 If IsNothing(MailleApres) Then MailleApresNothing = True
                 ' A rail is reinforced only when the reinforced-width option is on: every full
                 ' level, and any level beside an access bay.
-                If MailleAvantNothing AndAlso ((pMailleApres.TypeMaille = clMaille.eTypeMaille.Accès) Or (lNiveau.TypeNiveau = clNiveau.eTypeNiveau.Complet)) Then
+                If MailleAvantNothing AndAlso ((Not MailleApresNothing AndAlso pMailleApres.TypeMaille = clMaille.eTypeMaille.Accès) Or (lNiveau.TypeNiveau = clNiveau.eTypeNiveau.Complet)) Then
                     Renfort = True
                 End If
-                If MailleApresNothing AndAlso ((pMailleAvant.TypeMaille = clMaille.eTypeMaille.Accès) Or (lNiveau.TypeNiveau = clNiveau.eTypeNiveau.Complet)) Then
+                If MailleApresNothing AndAlso ((Not MailleAvantNothing AndAlso pMailleAvant.TypeMaille = clMaille.eTypeMaille.Accès) Or (lNiveau.TypeNiveau = clNiveau.eTypeNiveau.Complet)) Then
                     Renfort = True
                 End If
                 If (Not MailleAvantNothing And Not MailleApresNothing) AndAlso

@@ -126,9 +126,9 @@ Friend Class clModuleMaille
         ' the floating-point sum still reaches it, 4.0.
         For i = pPosXDebut To pPosXDebut + pLongueur Step ecartToles
 
-            myDoc.InsereBlock("HMCROCHE", pPosXDebut + i, pPosY, pPosZ + 0.3, 0, 1, 0, "PGCRO1", Selection, Nothing)
-            myDoc.InsereBlock("HMCROCHE", pPosXDebut + i, pPosY, pPosZ + 0.3, 0, 1, 0, "PGCRO2", Selection, Nothing)
-            myDoc.InsereBlock("HMCROCHE", pPosXDebut + i, pPosY, pPosZ + 0.075, 0, 1, 0, "PGCRO3", Selection, Nothing)
+            myDoc.InsereBlock("HMCROCHE", i, pPosY, pPosZ + 0.3, 0, 1, 0, "PGCRO1", Selection, Nothing)
+            myDoc.InsereBlock("HMCROCHE", i, pPosY, pPosZ + 0.3, 0, 1, 0, "PGCRO2", Selection, Nothing)
+            myDoc.InsereBlock("HMCROCHE", i, pPosY, pPosZ + 0.075, 0, 1, 0, "PGCRO3", Selection, Nothing)
 
             ' A sheet whose start is within one step of the run's end is anchored at the end
             ' itself instead of at i + 0.8, so the last sheet never sticks out past the run.
@@ -314,7 +314,7 @@ Friend Class clModuleMaille
                 Case ClModele.eTypeGC.MDS1, ClModele.eTypeGC.MDS2
 
 
-                    Me.InsertElement(Me.myModele.GetRefGC(Me.myModele.TypeGCEXT, retrait), MyBase.PosX + Me.Maille.Longueur - retrait, MyBase.PosY, MyBase.PosZ, 0, -1, 0, "GCI" & Format(Me.vMaille.Index, "00") & Format(Me.vNiveau.IndexNiveau, "000"))
+                    Me.InsertElement(Me.myModele.GetRefGC(Me.myModele.TypeGCEXT, retrait), MyBase.PosX + Me.Maille.Longueur - retrait, MyBase.PosY, MyBase.PosZ, 0, -1, 0, "GCI" & Format(Me.vMaille.Index, "000") & Format(Me.vNiveau.IndexNiveau, "000"))
             End Select
         End If
 
@@ -333,7 +333,7 @@ Friend Class clModuleMaille
                         Me.InsertElement(Me.myModele.GetRefLisseSecu(Me.vMaille.Longueur - retrait, Me.myModele.TypeGCInt), MyBase.PosX, MyBase.PosY, MyBase.PosZ + 1.5, 0, -1, 0, "LI4" & Format(Me.vMaille.Index, "000") & Format(Me.vNiveau.IndexNiveau, "000"))
                     End If
                 Case ClModele.eTypeGC.MDS1, ClModele.eTypeGC.MDS2
-                    Me.InsertElement(Me.myModele.GetRefGC(Me.myModele.TypeGCInt, Me.vMaille.Longueur - retrait), MyBase.PosX, MyBase.PosY, MyBase.PosZ, 0, -1, 0, "GCI" & Format(Me.vMaille.Index, "00") & Format(Me.vNiveau.IndexNiveau, "000"))
+                    Me.InsertElement(Me.myModele.GetRefGC(Me.myModele.TypeGCInt, Me.vMaille.Longueur - retrait), MyBase.PosX, MyBase.PosY, MyBase.PosZ, 0, -1, 0, "GCI" & Format(Me.vMaille.Index, "000") & Format(Me.vNiveau.IndexNiveau, "000"))
 
                     If Me.vMaille.TypeMaille = clMaille.eTypeMaille.Accès And Me.Niveau.PosZ < Me.Facade.GetStructureFacade.HauteurPlancher Then
                         Me.InsertElement(Me.myModele.GetRefLisseSecu(Me.vMaille.Longueur - retrait, Me.myModele.TypeGCInt), MyBase.PosX, MyBase.PosY, MyBase.PosZ + 1.5, 0, -1, 0, "LI4" & Format(Me.vMaille.Index, "000") & Format(Me.vNiveau.IndexNiveau, "000"))
@@ -439,8 +439,8 @@ Friend Class clModuleMaille
             ' then about Y, at PosZ + 1.
             If Me.Facade.GetStructureFacade.myStructure.GetTypeSecuInt <> ClModele.eTypeGC.Sans Then
                 '=================== COUVRE SECU INT =========================
-                Me.myDoc.MirrorLastElement(MyBase.PosX + Me.Maille.Longueur / 2, (MyBase.PosY - Me.Facade.GetStructureFacade.Largeur) / 2, MyBase.PosZ + 1, "Z", "yes", MyBase.Selection)
-                Me.myDoc.MirrorLastElement(MyBase.PosX + Me.Maille.Longueur / 2, (MyBase.PosY - Me.Facade.GetStructureFacade.Largeur) / 2, MyBase.PosZ + 1, "Y", "no", MyBase.Selection)
+                Me.myDoc.MirrorLastElement(MyBase.PosX + Me.Maille.Longueur / 2, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur / 2, MyBase.PosZ + 1, "Z", "yes", MyBase.Selection)
+                Me.myDoc.MirrorLastElement(MyBase.PosX + Me.Maille.Longueur / 2, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur / 2, MyBase.PosZ + 1, "Y", "no", MyBase.Selection)
 
             End If
         End If

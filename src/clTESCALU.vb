@@ -403,6 +403,7 @@ Public Class clTESCALU
         ''' </summary>
         Public Sub CreateFile(ByVal pHauteurFile As Double)
             Dim ZActuel As Double = 0
+            vDecZ = 0
 
             vRefSocle = "HMSOCREG"
             InsertElement("HMCALEBOIS", PosX, PosY, 0, 0, -1, 0, NomModule)

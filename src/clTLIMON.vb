@@ -403,8 +403,9 @@ Public Class clTLIMON
             Next
 
 
-            'Miroir par rapport à un AXE Y au centre du palier
-            myDocument.myDoc.CommandAction.CmdMirror(aSelDiagoGH, New gPoint(LongueurTour, -LargeurTour, 0), New gPoint(LongueurTour, -LargeurTour, 0), "no")
+            'Miroir par rapport à la face longue (axe X en -LargeurTour) : après le déplacement, les
+            'diagonales sont à 0.05 à l'extérieur de la face opposée, comme celles de cette face
+            myDocument.myDoc.CommandAction.CmdMirror(aSelDiagoGH, New gPoint(LongueurTour, -LargeurTour, 0), New gPoint(0, -LargeurTour, 0), "no")
 
             'Mise en place de tous les éléments de diago par rapport à la grande volée
             myDocument.myDoc.CommandAction.CmdMove(aSelDiagoGH, New gPoint(0, -LargeurTour, 0), New gPoint(LongueurTour, 0, 0))
@@ -991,6 +992,7 @@ Public Class clTLIMON
         Public Sub CreateFile(pHauteurFile As Double)
 
             Dim HauteurPoteaux As Double = 0
+            vDecZ = 0
             vRefSocle = "HMSOCREG"
 
             myCurrentDoc.InsereBlock("HMCALEBOIS", PosX, PosY, HauteurPoteaux - 0.33, 0, -1, 0, NomModule, Selection)

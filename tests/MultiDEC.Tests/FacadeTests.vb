@@ -169,6 +169,33 @@ Public Class FacadeTests
                    ' 12.7 x 8 m sur S1 (5 amarrages) et 6 x 8 m sur S2 (2).
                    Assert.Equal(5 + 2, d("EZPITON12"))
                    Assert.Equal(2 * (5 + 2), d("HMCOLF49"))
+                   ' Un pare-gravois sur S2 à 3 m couvre aussi l'angle : ses crochets partent de -0,7 m (largeur de S1).
+                   Cellule(h.S2, 2, "PareGravois", True)
+                   Dessine(h)
+                   Dim crochets = Programme.Form.CurrentDocument.myDoc.Model.Entities.OfType(Of VectorDraw.Professional.vdFigures.vdInsert)().Where(Function(i) i.Block.Name = "HMCROCHE")
+                   Assert.Equal(-0.7, Math.Round(crochets.Min(Function(i) i.InsertionPoint.x), 6))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FacadeEnUTroisiemeSectionPlusBasse()
+        Programme.Demarrer()
+        Ui.Run(Sub()
+                   Dim h = NouvelleFacade()
+                   h.rbS1S2S3.PerformClick()
+                   Section(h.S1, "12", "7")
+                   Section(h.S2, "6", "7")
+                   ' S3 en 1m00 : la dernière maille de S2 (3 m) reste sans maille de jonction.
+                   Section(h.S3, "6", "5")
+                   Saisit(h.S3.cbLargeurMaille, "1m00")
+                   Dessine(h)
+                   Assert.Empty(Ui.Messages)
+                   ' Les deux files du départ de S3 montent à 8 m, hauteur totale de S2 ; refaites, elles
+                   ' gardent l'embase sur le socle.
+                   Dim files = h.S3.myFacade.Jonctions(0).files
+                   Dim pieces = Function(pFile As clFile) pFile.Selection.OfType(Of VectorDraw.Professional.vdFigures.vdInsert)()
+                   Assert.Equal({4, 4}, files.Select(Function(fi) pieces(fi).Count(Function(i) i.Block.Name = "HMPOT20")))
+                   Assert.Equal(0.0, pieces(files(0)).First(Function(i) i.Block.Name = "HMEMB").InsertionPoint.z)
                End Sub)
     End Sub
 

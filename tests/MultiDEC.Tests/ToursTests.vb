@@ -165,6 +165,9 @@ Public Class ToursTests
                    ' laisse 0,2999…) ; le seul plateau de 0m20 est celui du demi-palier de la volée de 1 m.
                    Assert.Equal(68, q("HMPLA070298CL6"))
                    Assert.Equal(1, q("HMPLA0702CL6"))
+                   ' Les diagonales des grands côtés sont à 0m05 à l'extérieur de leur face : y = -1,45 et 0,05.
+                   Dim grandsCotes = Pieces().Where(Function(i) i.Label = "DIAGO" AndAlso i.ExtrusionVector.x = 0)
+                   Assert.Equal({-1.45, 0.05}, grandsCotes.Select(Function(i) Math.Round(i.InsertionPoint.y, 6)).Distinct().OrderBy(Function(y) y))
                End Sub)
     End Sub
 
