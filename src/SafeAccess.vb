@@ -36,11 +36,11 @@ Module SafeAccessModele
         Dim s As String
         s = ""
         Select Case longueurUtile
-            Case CSng("4m") Or CSng("8m")
+            Case 4, 8
                 s = "HMPLIM200AX"
-            Case CSng("5m") Or CSng("10m")
+            Case 5, 10
                 s = "HMPLIM250AX"
-            Case CSng("6m") Or CSng("12m") Or CSng("13m")
+            Case 6, 12, 13
                 s = "HMPLIM300AX"
             Case CSng("8")
                 s = "HMPLIM070AX"
@@ -52,7 +52,7 @@ Module SafeAccessModele
         Dim s As String
         s = ""
         Select Case longueurUtile
-            Case CSng("13m")
+            Case 13
                 s = "HMPLIM100AX"
 
         End Select

@@ -36,7 +36,7 @@ Public MustInherit Class clModuleSA
     End Sub
 
     Public Sub Dispose()
-        For Each obj As vdInsert In Selection
+        For Each obj As vdInsert In Selection.Cast(Of vdInsert).ToList()
             Selection.RemoveItem(obj)
             SA.CurrentDoc.Model.Entities.RemoveItem(obj)
         Next
@@ -78,7 +78,7 @@ Public Class clKitEmov
         SA.Document.InsereBlock("HMSAKITEMOV", PosX + 3 * LongueurKit / 4, PosY - SA.Largeur, PosZ, 0, -1, 0, "HMSAKITEMOV", Selection)
         SA.Document.InsereBlock("HMSAROUELIB", PosX + LongueurKit / 4, PosY, PosZ, 0, -1, 0, "HMSAKITEMOV", Selection)
         SA.Document.InsereBlock("HMSAROUELIB", PosX + 3 * LongueurKit / 4, PosY, PosZ, 0, -1, 0, "HMSAKITEMOV", Selection)
-        Dim PosGyro = LongueurKit / 2
+        Dim PosGyro = PosX + LongueurKit / 2
 
         SA.Document.InsereBlock("HMSAGYROSUP", PosGyro, PosY, PosZ + 1.5, 0, -1, 0, "HMSAKITEMOV", Selection)
         SA.Document.InsereBlock("HMSAGYROPROTECT", PosGyro, PosY, PosZ + 2, 0, -1, 0, "HMSAKITEMOV", Selection)

@@ -72,7 +72,7 @@ Public Class clSafeAccess
 
         ' The flying deck pushes every length dimension 0.5 further out so they clear its extra
         ' geometry.
-        If Me.FlyingDeck Then
+        If Not IsNothing(Me.ModFlyingDeck) Then
             oDecalLG += 0.5
         End If
         ' Dimension lines are stacked at Z 2.5, 3 and 3.5 (plus the offset) so that section,
@@ -103,7 +103,7 @@ Public Class clSafeAccess
             ' double access it runs from -2.5 to 9.5, which is 12.
             If Me.PontLevis Then oPosX -= 1.0
             If Me.DoubleAcces Then oPosY += 1.5
-            If Me.FlyingDeck Then oPosY += 1.0
+            If Not IsNothing(Me.ModFlyingDeck) Then oPosY += 1.0
             Using pg1 As New gPoint(oPosX, oPosZ, 2)
                 Using pg2 As New gPoint(oPosY, oPosZ, 2)
                     Using pg3 As New gPoint(oPosY, oPosZ, 3.5 + oDecalLG)
@@ -155,11 +155,11 @@ Public Class clSafeAccess
             End Using
             '-------------Independant de la largeur-----------------------
             oPosX -= 1.5 '1.2 pour le nez + 0.3 pour complement
-            ' This branch tests the built module rather than the PontLevis flag, and subtracts 0.7
-            ' instead of 1.0.
-            If Not IsNothing(ModPontLevis) Then oPosX -= 0.7
+            ' This branch tests the built module rather than the PontLevis flag: 0.7 for a
+            ' reception only, 1.0 for a full drawbridge, as in LongueurTotale.
+            If Not IsNothing(ModPontLevis) Then oPosX -= If(ModPontLevis.ReceptionOnly, 0.7, 1.0)
             If Me.DoubleAcces Then oPosY += 1.5
-            If Me.FlyingDeck Then oPosY += 1.0
+            If Not IsNothing(Me.ModFlyingDeck) Then oPosY += 1.0
             Using pg1 As New gPoint(oPosX, oPosZ, 0)
                 Using pg2 As New gPoint(oPosY, oPosZ, 0)
                     Using pg3 As New gPoint(oPosY, oPosZ, -1.5)
@@ -335,7 +335,7 @@ Public Class clSafeAccess
                 End If
             End If
             If Me.DoubleAcces Then TOto += 1.5
-            If Me.FlyingDeck Then TOto += 1.0
+            If Not IsNothing(Me.ModFlyingDeck) Then TOto += 1.0
             Return TOto
         End Get
     End Property
