@@ -110,17 +110,16 @@ Public Class clTLIMON
     ''' </summary>
     Private Sub InverseDiago()
 
-        Using aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
-            Using SizeDiago As gPoint = clPorteLimon.elementsize(aInsert)
-                Console.WriteLine((aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2)
-                Console.WriteLine((aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2)
+        Dim aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
+        Using SizeDiago As gPoint = clPorteLimon.elementsize(aInsert)
+            Console.WriteLine((aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2)
+            Console.WriteLine((aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2)
 
-                If SizeDiago.x = 0 Then
-                    myDocument.myDoc.CommandAction.CmdMirror(aInsert, New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2), New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2 - 1), "no")
-                ElseIf SizeDiago.y = 0 Then
-                    myDocument.myDoc.CommandAction.CmdMirror(aInsert, New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2), New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2 - 1, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2), "no")
-                End If
-            End Using
+            If SizeDiago.x = 0 Then
+                myDocument.myDoc.CommandAction.CmdMirror(aInsert, New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2), New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2 - 1), "no")
+            ElseIf SizeDiago.y = 0 Then
+                myDocument.myDoc.CommandAction.CmdMirror(aInsert, New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2), New gPoint((aInsert.BoundingBox.Max.x + aInsert.BoundingBox.Min.x) / 2, (aInsert.BoundingBox.Max.y + aInsert.BoundingBox.Min.y) / 2 - 1, (aInsert.BoundingBox.Max.z + aInsert.BoundingBox.Min.z) / 2), "no")
+            End If
         End Using
         myDocument.myDoc.GetGripSelection.RemoveAll()
         myDocument.myDoc.Redraw(True)
@@ -130,16 +129,14 @@ Public Class clTLIMON
     ''' The 0.5 m step matches the rail spacing used throughout.
     ''' </summary>
     Private Sub MonteElement()
-        Using aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
-            myDocument.myDoc.CommandAction.CmdMove(aInsert, New gPoint(0, 0, 0), New gPoint(0, 0, 0.5))
-        End Using
+        Dim aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
+        myDocument.myDoc.CommandAction.CmdMove(aInsert, New gPoint(0, 0, 0), New gPoint(0, 0, 0.5))
         myDocument.myDoc.GetGripSelection.RemoveAll()
         myDocument.myDoc.Redraw(True)
     End Sub
     Private Sub DescendElement()
-        Using aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
-            myDocument.myDoc.CommandAction.CmdMove(aInsert, New gPoint(0, 0, 0), New gPoint(0, 0, -0.5))
-        End Using
+        Dim aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
+        myDocument.myDoc.CommandAction.CmdMove(aInsert, New gPoint(0, 0, 0), New gPoint(0, 0, -0.5))
         myDocument.myDoc.GetGripSelection.RemoveAll()
         myDocument.myDoc.Redraw(True)
     End Sub
@@ -177,9 +174,8 @@ Public Class clTLIMON
     ''' such as TrouvePlinthe.
     ''' </summary>
     Private Sub SupprimeItem()
-        Using aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
-            aInsert.visibility = vdPrimaries.vdFigure.VisibilityEnum.Invisible
-        End Using
+        Dim aInsert As vdFigures.vdInsert = myDocument.myDoc.GetGripSelection.Last
+        aInsert.visibility = vdPrimaries.vdFigure.VisibilityEnum.Invisible
         myDocument.myDoc.GetGripSelection.RemoveAll()
         myDocument.myDoc.Redraw(True)
     End Sub
@@ -407,8 +403,9 @@ Public Class clTLIMON
             Next
 
 
-            'Miroir par rapport à un AXE Y au centre du palier
-            myDocument.myDoc.CommandAction.CmdMirror(aSelDiagoGH, New gPoint(LongueurTour, -LargeurTour, 0), New gPoint(LongueurTour, -LargeurTour, 0), "no")
+            'Miroir par rapport à la face longue (axe X en -LargeurTour) : après le déplacement, les
+            'diagonales sont à 0.05 à l'extérieur de la face opposée, comme celles de cette face
+            myDocument.myDoc.CommandAction.CmdMirror(aSelDiagoGH, New gPoint(LongueurTour, -LargeurTour, 0), New gPoint(0, -LargeurTour, 0), "no")
 
             'Mise en place de tous les éléments de diago par rapport à la grande volée
             myDocument.myDoc.CommandAction.CmdMove(aSelDiagoGH, New gPoint(0, -LargeurTour, 0), New gPoint(LongueurTour, 0, 0))
@@ -995,6 +992,7 @@ Public Class clTLIMON
         Public Sub CreateFile(pHauteurFile As Double)
 
             Dim HauteurPoteaux As Double = 0
+            vDecZ = 0
             vRefSocle = "HMSOCREG"
 
             myCurrentDoc.InsereBlock("HMCALEBOIS", PosX, PosY, HauteurPoteaux - 0.33, 0, -1, 0, NomModule, Selection)
