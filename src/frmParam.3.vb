@@ -167,17 +167,17 @@ Partial Public Class frmParam
     Private Sub ChargeInstructions()
         ' Each file loads on its own. A missing or unreadable file hides only its own box.
         Try
-            rtfGENERAL.Rtf = New StreamReader(Application.StartupPath & "\lib\GENERAL.rtf").ReadToEnd
+            rtfGENERAL.Rtf = File.ReadAllText(Application.StartupPath & "\lib\GENERAL.rtf")
         Catch ex As Exception
             rtfGENERAL.Visible = False
         End Try
         Try
-            rtfLIMONS.Rtf = New StreamReader(Application.StartupPath & "\lib\LIMONS.rtf").ReadToEnd
+            rtfLIMONS.Rtf = File.ReadAllText(Application.StartupPath & "\lib\LIMONS.rtf")
         Catch ex As Exception
             rtfLIMONS.Visible = False
         End Try
         Try
-            rtfTESCALU.Rtf = New StreamReader(Application.StartupPath & "\lib\TESCALU.rtf").ReadToEnd
+            rtfTESCALU.Rtf = File.ReadAllText(Application.StartupPath & "\lib\TESCALU.rtf")
         Catch ex As Exception
             rtfTESCALU.Visible = False
         End Try

@@ -322,7 +322,7 @@ retry:
                         ' keeps the filter expression valid. Concatenating with "" turns an empty
                         ' cell into an empty string.
                         r = MultiDECDataSet.Tables("Tarif").Select("Référence = '" & Replace(.Cells("Référence").Value & "", "'", "''") & "'")
-                        If Not r Is Nothing Then
+                        If r.Length > 0 Then
                             .Cells("Désignation").Value = r(0).Item("Désignation")
                             .Cells("PrixTarif").Value = r(0).Item("Prix U")
                             ' PrixTarif keeps the list price as stored, while PrixU gets its

@@ -243,7 +243,7 @@ Partial Public Class frmParam
         If Not IsNothing(CurrentDocument) Then
             CurrentDocument.SetVue(X, Y, Z)
         ElseIf Not IsNothing(CurrentFacade) Then
-            CurrentDocument.SetVue(X, Y, Z)
+            CurrentFacade.CurrentDocument.SetVue(X, Y, Z)
         Else
             ' The angles are converted to radians, then the running action is disposed and the
             ' view is zoomed to extents so the whole model is visible after the view change.
@@ -278,11 +278,13 @@ Partial Public Class frmParam
     End Sub
 
     Private Sub RotationXToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
-        Rotation("X", InputBox("Entrer l'Angle de rotation", "Rotation X"))
+        Dim Angle As String = InputBox("Entrer l'Angle de rotation", "Rotation X")
+        If IsNumeric(Angle) Then Rotation("X", Angle)
     End Sub
 
     Private Sub RotationYToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
-        Rotation("Y", InputBox("Entrer l'Angle de rotation", "Rotation Y"))
+        Dim Angle As String = InputBox("Entrer l'Angle de rotation", "Rotation Y")
+        If IsNumeric(Angle) Then Rotation("Y", Angle)
     End Sub
 
 End Class

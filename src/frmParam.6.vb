@@ -19,7 +19,8 @@ Partial Public Class frmParam
 
 #Region "Actions de menu"
     Private Sub RotationZToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        Rotation("Z", InputBox("Entrer l'Angle de rotation", "Rotation Z"))
+        Dim Angle As String = InputBox("Entrer l'Angle de rotation", "Rotation Z")
+        If IsNumeric(Angle) Then Rotation("Z", Angle)
     End Sub
 
     ''' <summary>
@@ -39,7 +40,7 @@ Partial Public Class frmParam
     ''' <summary>
     ''' Rotates every block insert in the most recent selection about its own insertion point. Only
     ''' entities whose exact type is vdInsert are rotated. The Angle comes in from an InputBox
-    ''' string, so text that is not a number throws on conversion before this runs.
+    ''' string; the menu handlers pass it only when it is a number.
     ''' </summary>
     Sub Rotation(Axe As String, Angle As Double)
         Dim Objet As vdInsert = Nothing
@@ -76,7 +77,7 @@ Partial Public Class frmParam
         If Not IsNothing(CurrentDocument) Then
             CurrentDocument.SetVueInitiale3D()
         ElseIf Not IsNothing(CurrentFacade) Then
-            CurrentDocument.SetVueInitiale3D()
+            CurrentFacade.CurrentDocument.SetVueInitiale3D()
         ElseIf Not IsNothing(CurrentDocument.myDoc) Then
             Dim mat As VectorDraw.Geometry.Matrix = CurrentDocument.myDoc.World2ViewMatrix
             ' Initial 3D view angles in degrees, converted to radians for SetToViewAngles.
@@ -102,7 +103,7 @@ Partial Public Class frmParam
         If Not IsNothing(CurrentDocument) Then
             CurrentDocument.SetRotationLibre(True)
         ElseIf Not IsNothing(CurrentFacade) Then
-            CurrentDocument.SetRotationLibre(True)
+            CurrentFacade.CurrentDocument.SetRotationLibre(True)
         ElseIf Not IsNothing(CurrentDocument.myDoc) Then
             CurrentDocument.myDoc.Model.ActionUtility.getUserDynamicRotEx(True)
         End If
@@ -209,8 +210,8 @@ Partial Public Class frmParam
             Case 1
                 ' With alternating 1 m and 2 m stages, only heights whose remainder mod 3 is 0 or
                 ' 1 can be reached. For example 4 is accepted and 5 (5 mod 3 = 2) is rejected.
-                ' Empty text reads as 0 and passes.
-                If CInt("0" & TxtHauteuresca.Text) Mod 3 = 2 Then
+                ' Empty text, or text that is not a number, reads as 0 and passes.
+                If CInt(Val(TxtHauteuresca.Text)) Mod 3 = 2 Then
                     MsgBox("Sur une tour avec étages de 1m et 2m altérnés, vous ne pouvez pas obtenir la hauteur " & TxtHauteuresca.Text & " ! ", vbCritical, "Tour Escaliers Alu")
                     TxtHauteuresca.Text = ""
                     TxtHauteuresca.Focus()
@@ -294,8 +295,8 @@ Partial Public Class frmParam
         Select Case CbConfigTourLimon.SelectedIndex
             Case 1
                 ' With 3 m stages, heights 2, 5, 8, 11… are rejected, since (h − 2) mod 3 = 0. For
-                ' example 3, 4 and 6 pass. Empty text gives −2 and is not rejected.
-                If (CDbl("0" & TxtHauteurLimon.Text) - 2) Mod 3 = 0 Or TxtHauteurLimon.Text = "5" Then
+                ' example 3, 4 and 6 pass. Empty or non-numeric text gives −2 and is not rejected.
+                If (Val(TxtHauteurLimon.Text) - 2) Mod 3 = 0 Or TxtHauteurLimon.Text = "5" Then
                     MsgBox("Sur un tour avec étages de 3m, vous ne pouvez pas obtenir la hauteur " & TxtHauteurLimon.Text & " ! ", vbCritical, "Erreur Hauteur")
                     TxtHauteurLimon.Text = ""
                     TxtHauteurLimon.Focus()
@@ -512,9 +513,9 @@ Partial Public Class frmParam
                     ' in the database. No keeps them for this session only.
                     ImportRefClient(MultiDECDataSet, OpenFileDialog1.OpenFile(), MsgBox("Sauvegarder les références importées dans la base ?" & vbCrLf &
                            "Si Non, elle seront valables uniquement pour la session en cours", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Sauvegarde Ref Importées") = MsgBoxResult.Yes)
+                    MsgBox("Import terminé !", MsgBoxStyle.Information, "Import Ref Client")
                 End If
             End Using
-            MsgBox("Import terminé !", MsgBoxStyle.Information, "Import Ref Client")
         End If
     End Sub
 

@@ -30,6 +30,8 @@ Public Class ucStructFacade : Inherits UserControl
         LoadDefautValues()
 
         myFacade = New clFacade2020(Me)
+        ' A default-checked diagonal box is applied once myFacade exists.
+        chkDIAGOPLUS_CheckedChanged(chkDIAGOPLUS, EventArgs.Empty)
     End Sub
 
     Public Overloads Sub Dispose()
@@ -467,6 +469,8 @@ Public Class ucStructFacade : Inherits UserControl
     End Sub
 
     Private Sub chkDIAGOPLUS_CheckedChanged(sender As Object, e As EventArgs) Handles chkDIAGOPLUS.CheckedChanged
+        ' LoadDefautValues sets this box from the constructor before myFacade exists.
+        If IsNothing(myFacade) Then Exit Sub
         If chkDIAGOPLUS.Checked Then
             ' One bay in two gets diagonals when checked, otherwise the step is 5. Diagonals are
             ' then recomputed.

@@ -752,12 +752,12 @@ Public Class ucStructureHM
     Private Sub cbSecuExt_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbSecuExt.SelectedIndexChanged
         With cbPlintheExt
             .Items.Clear()
-            ' The list is refiltered for the chosen guardrail. If the filtered list is empty,
-            ' setting index 0 throws.
+            ' The list is refiltered for the chosen guardrail. If the filtered list is empty, the
+            ' combo stays empty and the validation asks for a toe board.
             .Items.AddRange(majListePlinthesFacade(GetTypeSecu(cbSecuExt.Text), frmDefautParam.ListePLExt).ToArray)
             If .Items.Contains(frmDefautParam.PLExt) Then
                 .SelectedIndex = .Items.IndexOf(frmDefautParam.PLExt)
-            Else
+            ElseIf .Items.Count > 0 Then
                 .SelectedIndex = 0
             End If
 
@@ -799,7 +799,7 @@ Public Class ucStructureHM
             ' The interior default comes first, then the exterior default, then the first entry.
             ElseIf .Items.Contains(frmDefautParam.PLExt) Then
                 .SelectedIndex = .Items.IndexOf(frmDefautParam.PLExt)
-            Else
+            ElseIf .Items.Count > 0 Then
                 .SelectedIndex = 0
             End If
 

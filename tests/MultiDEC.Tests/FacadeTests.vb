@@ -95,6 +95,17 @@ Public Class FacadeTests
                    Assert.Equal({"S1", "S2", "S3"}, h.TabCtrlStructures.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).ToArray())
                    h.rbS1.PerformClick()
                    Assert.Equal({"S1"}, h.TabCtrlStructures.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).ToArray())
+
+                   ' « Diagonales 1 maille sur 2 » enregistrée : la nouvelle façade diagonalise une maille sur deux.
+                   Dim diagoPlus = reglages.DefautDIAGOPLUS
+                   Try
+                       reglages.DefautDIAGOPLUS = True
+                       Dim s1 = NouvelleFacade().S1
+                       Section(s1, "12", "7")
+                       Assert.Equal({True, False, True, False}, s1.myFacade.Mailles.Cast(Of clMaille).Select(Function(m) m.Diago))
+                   Finally
+                       reglages.DefautDIAGOPLUS = diagoPlus
+                   End Try
                End Sub)
     End Sub
 

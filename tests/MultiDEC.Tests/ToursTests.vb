@@ -128,6 +128,14 @@ Public Class ToursTests
                    f.CbLargeurEsca.Focus()
                    Assert.Equal({"Sur une tour avec étages de 1m et 2m altérnés, vous ne pouvez pas obtenir la hauteur 8 ! "}, Ui.Messages)
                    Assert.Equal("", f.TxtHauteuresca.Text)
+                   ' Une hauteur négative passe la case, puis « Modéliser » la dit incohérente.
+                   f.TxtHauteuresca.Focus()
+                   f.TxtHauteuresca.Text = "-5"
+                   Ui.Repondre("OK")
+                   f.CbLargeurEsca.Focus()
+                   f.btnModeliserTESCALU.PerformClick()
+                   Assert.Equal({"Votre hauteur de tour est incohérente."}, Ui.Messages)
+                   Assert.Empty(Pieces())
                End Sub)
     End Sub
 
@@ -177,6 +185,11 @@ Public Class ToursTests
                    ' Le départ en escalier 2m ne se choisit que sur une tour à étages alternés.
                    f.CbConfigTourLimon.SelectedIndex = 0
                    f.CbConfigTourLimon.SelectedIndex = 1
+                   Assert.True(f.ChoixDepart.Visible)
+                   ' Une hauteur négative saisie puis quittée laisse le choix affiché.
+                   f.TxtHauteurLimon.Focus()
+                   f.TxtHauteurLimon.Text = "-5"
+                   f.CbLPalierLimon.Focus()
                    Assert.True(f.ChoixDepart.Visible)
                    f.CbConfigTourLimon.SelectedIndex = 0
                    Assert.False(f.ChoixDepart.Visible)
