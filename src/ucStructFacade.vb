@@ -417,34 +417,31 @@ Public Class ucStructFacade : Inherits UserControl
     Private Sub GridPlanchers_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles GridPlanchers.CellEndEdit
         Select Case GridPlanchers.Columns(e.ColumnIndex).Name
             Case "TypePlancher"
-                Using nv As clNiveau = GridPlanchers.Rows(e.RowIndex)
-                    nv.MajTypeNiveau()
-                End Using
+                Dim nv As clNiveau = GridPlanchers.Rows(e.RowIndex)
+                nv.MajTypeNiveau()
             Case "Console"
                 ' Brackets are kept only on straight structures. Otherwise the cell is emptied, the
                 ' "no bracket" value that Dessine and ResetConsole use.
                 If myStructure.ConfigStructure = ClModele.eConfigStructure.Droite Then
-                    Using nv As clNiveau = GridPlanchers.Rows(e.RowIndex)
-                        nv.MajTypeConsole()
-                    End Using
+                    Dim nv As clNiveau = GridPlanchers.Rows(e.RowIndex)
+                    nv.MajTypeConsole()
                 Else
                     MsgBox("Les consoles ne sont possibles que pour les structures droites", 48 + 0, "Consoles")
                     GridPlanchers.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = ""
                 End If
             Case "PareGravois"
-                Using nv As clNiveau = GridPlanchers.Rows(e.RowIndex)
-                    nv.MajPareGravois()
-                    ' Keeps the netting choice in step with debris screens. Adding a screen while
-                    ' uncovered switches to covered. Removing the last screen while covered asks
-                    ' the user, and a No returns to uncovered.
-                    If Me.ContainsPareGravois And Me.cbFilet.SelectedIndex = 0 Then
-                        cbFilet.SelectedIndex = 1
-                    ElseIf Not Me.ContainsPareGravois And Me.cbFilet.SelectedIndex = 1 Then
-                        If MsgBox("L'échafaudage sera t-il revouvert d'un filet ?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Amarrage") = MsgBoxResult.No Then
-                            cbFilet.SelectedIndex = 0
-                        End If
+                Dim nv As clNiveau = GridPlanchers.Rows(e.RowIndex)
+                nv.MajPareGravois()
+                ' Keeps the netting choice in step with debris screens. Adding a screen while
+                ' uncovered switches to covered. Removing the last screen while covered asks
+                ' the user, and a No returns to uncovered.
+                If Me.ContainsPareGravois And Me.cbFilet.SelectedIndex = 0 Then
+                    cbFilet.SelectedIndex = 1
+                ElseIf Not Me.ContainsPareGravois And Me.cbFilet.SelectedIndex = 1 Then
+                    If MsgBox("L'échafaudage sera t-il revouvert d'un filet ?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Amarrage") = MsgBoxResult.No Then
+                        cbFilet.SelectedIndex = 0
                     End If
-                End Using
+                End If
         End Select
     End Sub
 
@@ -636,12 +633,11 @@ Public Class ucStructFacade : Inherits UserControl
     End Property
 
     Private Sub GridLongMailles_UserDeletingRow(sender As Object, e As DataGridViewRowCancelEventArgs) Handles GridLongMailles.UserDeletingRow
-        Using row As clMaille = e.Row
-            ' The length is subtracted and the bay removed from Mailles before the grid drops the
-            ' row. UserDeletedRow then recomputes positions and the total.
-            LongueurObtenue -= row.Longueur
-            myFacade.Mailles.Remove(row)
-        End Using
+        Dim row As clMaille = e.Row
+        ' The length is subtracted and the bay removed from Mailles before the grid drops the
+        ' row. UserDeletedRow then recomputes positions and the total.
+        LongueurObtenue -= row.Longueur
+        myFacade.Mailles.Remove(row)
     End Sub
 
     Private Sub GridLongMailles_UserDeletedRow(sender As Object, e As DataGridViewRowEventArgs) Handles GridLongMailles.UserDeletedRow
