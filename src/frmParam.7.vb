@@ -65,7 +65,7 @@ Partial Public Class frmParam
             MsgBox("Veuillez choisir la largeur de la tour.", vbExclamation + vbOKOnly, "Tour Escalier Alu")
             Exit Sub
         End If
-        If Not IsNumeric(Me.TxtHauteuresca.Text) OrElse CInt(Me.TxtHauteuresca.Text) < 0 Then
+        If Not IsNumeric(Me.TxtHauteuresca.Text) OrElse CInt(Me.TxtHauteuresca.Text) <= 0 Then
             MsgBox("Votre hauteur de tour est incohérente.", vbExclamation + vbOKOnly, "Tour Escalier Alu")
             Exit Sub
         Else

@@ -128,7 +128,7 @@ Public Class ToursTests
                    f.CbLargeurEsca.Focus()
                    Assert.Equal({"Sur une tour avec étages de 1m et 2m altérnés, vous ne pouvez pas obtenir la hauteur 8 ! "}, Ui.Messages)
                    Assert.Equal("", f.TxtHauteuresca.Text)
-                   ' Une hauteur négative passe la case, puis « Modéliser » la dit incohérente.
+                   ' Une hauteur négative passe la case, puis « Modéliser » la dit incohérente, comme une hauteur nulle.
                    f.TxtHauteuresca.Focus()
                    f.TxtHauteuresca.Text = "-5"
                    Ui.Repondre("OK")
@@ -136,6 +136,10 @@ Public Class ToursTests
                    f.btnModeliserTESCALU.PerformClick()
                    Assert.Equal({"Votre hauteur de tour est incohérente."}, Ui.Messages)
                    Assert.Empty(Pieces())
+                   f.TxtHauteuresca.Text = "0"
+                   Ui.Repondre("OK")
+                   f.btnModeliserTESCALU.PerformClick()
+                   Assert.Equal({"Votre hauteur de tour est incohérente."}, Ui.Messages)
                End Sub)
     End Sub
 
