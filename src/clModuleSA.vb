@@ -192,7 +192,7 @@ Public Class clPontLevis
                     Dim Article As clItemDecompte = Nothing
                     ' Parts with the same block name merge into one line. Duplicates placed at the
                     ' same spot each add 1 to Qte.
-                    Article = Result.Find(Function(obj2) obj2.Code = obj.Block.Name)
+                    Article = Result.Find(Function(Ligne) Ligne.Code = obj.Block.Name)
                     If Not IsNothing(Article) Then
                         Article.Qte += 1
                     Else
@@ -245,7 +245,7 @@ Public Class clFlyingDeck
             ' one. In detail mode every insert is counted.
             If (Not SA.DecompteDetail And obj.Label <> "HMSAFDKIT") Or SA.DecompteDetail Then
                 Dim Article As clItemDecompte = Nothing
-                Article = Result.Find(Function(obj2) obj2.Code = obj.Block.Name)
+                Article = Result.Find(Function(Ligne) Ligne.Code = obj.Block.Name)
                 If Not IsNothing(Article) Then
                     Article.Qte += 1
                 Else
@@ -409,8 +409,7 @@ Public Class clEscalierSA
     ''' </summary>
     Public ReadOnly Property PositionActuelle As gPoint
         Get
-            Dim Result = CType(Selection.Item(0), vdInsert).InsertionPoint
-            Return Result
+            Return CType(Selection.Item(0), vdInsert).InsertionPoint
         End Get
     End Property
 
@@ -428,7 +427,7 @@ Public Class clEscalierSA
             ' insert is counted by block name.
             If (Not obj.Label.StartsWith("HMSAESCALIER") And Not SA.DecompteDetail) Or SA.DecompteDetail Then
                 Dim Article As clItemDecompte = Nothing
-                Article = Result.Find(Function(obj2) obj2.Code = obj.Block.Name)
+                Article = Result.Find(Function(Ligne) Ligne.Code = obj.Block.Name)
                 If Not IsNothing(Article) Then
                     Article.Qte += 1
                 Else

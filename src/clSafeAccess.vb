@@ -326,17 +326,17 @@ Public Class clSafeAccess
     ''' </summary>
     Public ReadOnly Property LongueurTotale() As Double
         Get
-            Dim TOto As Double = LongueurUtile + 1.5
+            Dim Longueur As Double = LongueurUtile + 1.5
             If Not IsNothing(ModPontLevis) Then
                 If ModPontLevis.ReceptionOnly Then
-                    TOto += 0.7
+                    Longueur += 0.7
                 Else
-                    TOto += 1.0
+                    Longueur += 1.0
                 End If
             End If
-            If Me.DoubleAcces Then TOto += 1.5
-            If Not IsNothing(Me.ModFlyingDeck) Then TOto += 1.0
-            Return TOto
+            If Me.DoubleAcces Then Longueur += 1.5
+            If Not IsNothing(Me.ModFlyingDeck) Then Longueur += 1.0
+            Return Longueur
         End Get
     End Property
     Private vPoidsToTal As Double = 0.0
