@@ -76,7 +76,7 @@ Module TLimon
         Else
             'Maille 1m05 mais pas plateaux NF, on force à plateau NF, puis centrage systématique (dxf et génération),
             'donc pas de test si éloigné
-            If frmParam.cbMailleBaseLIMON.SelectedIndex = 1 AndAlso frmParam.cbPlateauxLIMON.Text <> "Standards (NF)" Then
+            If frmParam.cbMailleBaseLIMON.SelectedIndex = ClModele.eLargeurBase._0m75 AndAlso frmParam.cbPlateauxLIMON.Text <> "Standards (NF)" Then
                 MsgBox("En maille de 0m75/1m05 seuls les plateaux NF sont possibles.", MsgBoxStyle.Exclamation, "Tour Escalier Limon")
                 ' A list without the NF entry leaves the index at -1 and validation stops.
                 frmParam.cbPlateauxLIMON.SelectedIndex = frmParam.cbPlateauxLIMON.Items.IndexOf("Standards (NF)")
@@ -86,7 +86,7 @@ Module TLimon
             End If
             ' With ChoixDepart checked a height of 7 is refused (7 Mod 3 = 1); unchecked, 8 is
             ' refused.
-            If frmParam.CbConfigTourLimon.SelectedIndex = 1 Then
+            If frmParam.CbConfigTourLimon.SelectedIndex = clTESCALU.eTypeTour.Niveaux_1m_2m Then
                 'We must have a complete set of three palier, 3n+2 if start is storys, only 3n+1 with work platfoms
                 If (frmParam.ChoixDepart.Checked And CInt("0" & frmParam.TxtHauteurLimon.Text) Mod 3 = 1) _
                     Or (Not frmParam.ChoixDepart.Checked And CInt("0" & frmParam.TxtHauteurLimon.Text) Mod 3 = 2) Then
