@@ -222,13 +222,13 @@ Public Class clTLIMON
             Dim NomPlinthe As String = "HMPLIM" & (100 * (SizePlinthe.x + SizePlinthe.y + SizePlinthe.z)).ToString("000") & "AX"
             For Each FigurePlinthe As vdPrimaries.vdFigure In myDocument.myDoc.Model.Entities
                 If FigurePlinthe.GetType.ToString.EndsWith("vdInsert") Then
-                    Dim aBabolus As vdFigures.vdInsert = FigurePlinthe
-                    If aBabolus.Block.Name = NomPlinthe Then
-                        If clPorteLimon.isSameSize(aBabolus, SizePlinthe) = True Then
+                    Dim aPlinthe As vdFigures.vdInsert = FigurePlinthe
+                    If aPlinthe.Block.Name = NomPlinthe Then
+                        If clPorteLimon.isSameSize(aPlinthe, SizePlinthe) = True Then
                             ' The plinth must be exactly 0.5 or 1 m below and share the
                             ' insertion X and Y. Positions are compared for exact equality.
-                            If (aBabolus.InsertionPoint.z = aInsert.InsertionPoint.z - 0.5 Or aBabolus.InsertionPoint.z = aInsert.InsertionPoint.z - 1) AndAlso aBabolus.InsertionPoint.x = aInsert.InsertionPoint.x And aBabolus.InsertionPoint.y = aInsert.InsertionPoint.y Then
-                                oDocument.myDoc.GetGripSelection.Add(aBabolus)
+                            If (aPlinthe.InsertionPoint.z = aInsert.InsertionPoint.z - 0.5 Or aPlinthe.InsertionPoint.z = aInsert.InsertionPoint.z - 1) AndAlso aPlinthe.InsertionPoint.x = aInsert.InsertionPoint.x And aPlinthe.InsertionPoint.y = aInsert.InsertionPoint.y Then
+                                oDocument.myDoc.GetGripSelection.Add(aPlinthe)
 
                                 Return True
                             End If
@@ -261,8 +261,8 @@ Public Class clTLIMON
         ' HauteurTotale equals HauteurTour, which is the last landing height plus 1 m of
         ' guardrail. The loops below use it up level by level.
         Dim HauteurTotale As Double = vHauteurDerPalier + 1
-        Dim LargeurDuPalier As Double = 0
-        Dim LargeurVoleePalier As Double = 0
+        Dim PosZNiveau As Double = 0
+        Dim HauteurNiveau As Double = 0
 
         If vTypeTour = clTESCALU.eTypeTour.Niveaux_2m Then
             Do While HauteurTotale >= 1
@@ -272,31 +272,31 @@ Public Class clTLIMON
                 ' the levels come out 1, 2, 2, 1 at PosZ 0, 1, 3, 5. Checked, they come out 2,
                 ' 2, 1, 1 at PosZ 0, 2, 4, 5.
                 If HauteurTotale - 1 < 2 Or (HauteurTotale - 1) Mod 2 = 1 And frmParam.ChoixDepart.Checked = False Then
-                    LargeurVoleePalier = 1
+                    HauteurNiveau = 1
                 Else
-                    LargeurVoleePalier = 2
+                    HauteurNiveau = 2
                 End If
-                ' LargeurDuPalier is passed as PosZ and adds up the level heights, so each
+                ' PosZNiveau is passed as PosZ and adds up the level heights, so each
                 ' level starts where the previous one ends. The level is added to listeNiveau
                 ' only after its constructor returns, and the constructor depends on that
                 ' order.
-                listeNiveau.Add(New clNiveauLimon(Me, listeNiveau.Count, 0, 0, LargeurDuPalier, LargeurVoleePalier))
-                LargeurDuPalier += LargeurVoleePalier
-                HauteurTotale -= LargeurVoleePalier
+                listeNiveau.Add(New clNiveauLimon(Me, listeNiveau.Count, 0, 0, PosZNiveau, HauteurNiveau))
+                PosZNiveau += HauteurNiveau
+                HauteurTotale -= HauteurNiveau
             Loop
 
         Else
 
             'Palier et Volee Alternée - Volée en premier (type B) par défaut
-            If frmParam.ChoixDepart.Checked = True Then LargeurVoleePalier = 2 Else LargeurVoleePalier = 1
+            If frmParam.ChoixDepart.Checked = True Then HauteurNiveau = 2 Else HauteurNiveau = 1
             ' Heights alternate between 1 and 2, starting with 2 when ChoixDepart is checked.
             ' With vHauteurDerPalier = 4 and the box unchecked, the levels are 1, 2, 1, 2 at
             ' PosZ 0, 1, 3, 4.
             Do While HauteurTotale >= 1
-                listeNiveau.Add(New clNiveauLimon(Me, listeNiveau.Count, 0, 0, LargeurDuPalier, LargeurVoleePalier))
-                LargeurDuPalier += LargeurVoleePalier
-                HauteurTotale -= LargeurVoleePalier
-                If LargeurVoleePalier = 1 Then LargeurVoleePalier = 2 Else LargeurVoleePalier = 1
+                listeNiveau.Add(New clNiveauLimon(Me, listeNiveau.Count, 0, 0, PosZNiveau, HauteurNiveau))
+                PosZNiveau += HauteurNiveau
+                HauteurTotale -= HauteurNiveau
+                If HauteurNiveau = 1 Then HauteurNiveau = 2 Else HauteurNiveau = 1
             Loop
         End If
 
@@ -1080,18 +1080,18 @@ Public Class clTLIMON
             ' depend on this and on levels being built from the bottom up.
             vNumNiveau = Tour.Niveaux.Count
             vHauteurNiveau = pHauteurNiveau
-            Dim RatioPosPalierX As Double = 0
-            Dim RatioPosPalierY As Double = 0
+            Dim PosPalierX As Double = 0
+            Dim PosPalierY As Double = 0
 
             ' Even levels put their landing at the far end (x = LargeurPalier + 2.5), and odd
             ' levels put it at the origin, so landings alternate ends from one level to the
             ' next. With LargeurPalier = 1.5, an even landing starts at x = 4.
             If IsNiveauPair Then
-                RatioPosPalierX = (1 * Tour.vLargeurPalier) + 2.5
-                RatioPosPalierY = -Tour.LargeurTour / 2
+                PosPalierX = (1 * Tour.vLargeurPalier) + 2.5
+                PosPalierY = -Tour.LargeurTour / 2
             End If
 
-            Palier = New clPalier(Me, NomModule & "_PALIER" & vNumNiveau.ToString("000"), RatioPosPalierX, RatioPosPalierY, PosZ)
+            Palier = New clPalier(Me, NomModule & "_PALIER" & vNumNiveau.ToString("000"), PosPalierX, PosPalierY, PosZ)
 
             Dim aMarcheSup As Boolean = False
             Dim aMarcheInf As Boolean = False
@@ -1115,11 +1115,11 @@ Public Class clTLIMON
                 Next
             End If
 
-            aMarcheInf = (RatioPosPalierX = 0 Or PosZ = 0 Or HauteurNiveau = 1)
+            aMarcheInf = (PosPalierX = 0 Or PosZ = 0 Or HauteurNiveau = 1)
             ' And binds tighter than Or here, so this reads ((PosZ = 0 Or PosZ > 1) And
-            ' (RatioPosPalierX > 0 Or PosZ = HauteurDerPalier Or vHauteurNiveau > 1)) Or
+            ' (PosPalierX > 0 Or PosZ = HauteurDerPalier Or vHauteurNiveau > 1)) Or
             ' HauteurNiveau = 1. Any 1 m level therefore starts with aMarcheSup True.
-            aMarcheSup = (PosZ = 0 Or PosZ > 1) And (RatioPosPalierX > 0 Or PosZ = Tour.vHauteurDerPalier Or vHauteurNiveau > 1) Or HauteurNiveau = 1
+            aMarcheSup = (PosZ = 0 Or PosZ > 1) And (PosPalierX > 0 Or PosZ = Tour.vHauteurDerPalier Or vHauteurNiveau > 1) Or HauteurNiveau = 1
             ' Dessine builds every level with PosX 0, so this check applies to all of them.
             ' Above a 1 m level, aMarcheSup is forced to False.
             If PosX = 0 Then
@@ -1132,7 +1132,7 @@ Public Class clTLIMON
             ' On the last landing, a second ring 1 m higher forms the top guardrail. Which
             ' inner end it closes depends on which end the landing is at.
             If PosZ = Tour.HauteurDerPalier Then
-                PlaceCerclage(PosZ + 1, False, False, True, (RatioPosPalierX > 0), RatioPosPalierX = 0)
+                PlaceCerclage(PosZ + 1, False, False, True, (PosPalierX > 0), PosPalierX = 0)
 
                 'On rajoute une lisse à mi hauteur pour fermer le cerclage en cours de montage si le niveau du dessous est à 1 lisse de haut.
                 If NumNiveau > 0 Then
@@ -1142,7 +1142,7 @@ Public Class clTLIMON
                     End If
                 End If
             ElseIf (PosZ + 1) Mod 2 = 0 And HauteurNiveau > 1 Then
-                PlaceCerclage(PosZ + 1, False, False, True, (RatioPosPalierX > 0), RatioPosPalierX = 0)
+                PlaceCerclage(PosZ + 1, False, False, True, (PosPalierX > 0), PosPalierX = 0)
 
             End If
         End Sub
