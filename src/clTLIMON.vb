@@ -1376,7 +1376,7 @@ Public Class clTLIMON
         Friend Shared Function elementsize(pElement As vdPrimaries.vdFigure) As gPoint
             Dim SizeElement As New gPoint
 
-            With CType(pElement, vdPrimaries.vdFigure)
+            With pElement
                 SizeElement.x = Math.Round((.BoundingBox.Max.x - .BoundingBox.Min.x), 3)
                 If SizeElement.x < 0.7 Then SizeElement.x = 0
                 SizeElement.y = Math.Round((.BoundingBox.Max.y - .BoundingBox.Min.y), 3)
