@@ -759,19 +759,19 @@ Public Class clTLIMON
         End Sub
 
         Public Sub PlaceSecu()
-            ' aRatioNiveau sets how far above the landing the rails go. It is 1 m, or 0.5 m on
+            ' aHauteurLisses sets how far above the landing the rails go. It is 1 m, or 0.5 m on
             ' a 1 m level. On the long faces it is also 0.5 m on the last landing.
-            Dim aRatioNiveau As Double = 1
-            If oPalier.Niveau.HauteurNiveau = 1 Then aRatioNiveau = 0.5
+            Dim aHauteurLisses As Double = 1
+            If oPalier.Niveau.HauteurNiveau = 1 Then aHauteurLisses = 0.5
 
             Select Case vNumFace
                 Case 0, 2
                     myCurrentDoc.InsereBlock(myModele.GetRefPlinthe(ClModele.eTypePlinthe.AXEE, Tour.vLargeurPalier), PosX, PosY, PosZ, 1, 0, 0, NomModule, Selection)
                     myCurrentDoc.RotateLastOnInsPt("z", 270)
 
-                    If PosZ = Tour.HauteurDerPalier Then aRatioNiveau = 0.5
+                    If PosZ = Tour.HauteurDerPalier Then aHauteurLisses = 0.5
 
-                    For i As Double = PosZ + 0.5 To PosZ + aRatioNiveau Step 0.5
+                    For i As Double = PosZ + 0.5 To PosZ + aHauteurLisses Step 0.5
                         ' Mod on a Double keeps the fraction (1.5 Mod 2 = 1.5), so only rails
                         ' at whole even heights such as 2 or 4 are skipped.
                         If i Mod 2 <> 0 Then
@@ -802,10 +802,10 @@ Public Class clTLIMON
                             For i As Double = 0 To Tour.LargeurTour Step aSize
                                 myCurrentDoc.InsereBlock(myModele.GetRefPlinthe(ClModele.eTypePlinthe.AXEE, aSize), PosX, -i, PosZ, 0, -1, 0, NomModule, Selection)
                                 myCurrentDoc.RotateLastOnInsPt("Z", aRotate)
-                                aRatioNiveau = 1.5
+                                aHauteurLisses = 1.5
                                 ' End rails go up to PosZ + 1.5. They stop below HauteurTour
                                 ' and skip whole even heights.
-                                For j As Double = PosZ + 0.5 To PosZ + aRatioNiveau Step 0.5
+                                For j As Double = PosZ + 0.5 To PosZ + aHauteurLisses Step 0.5
                                     If j Mod 2 <> 0 And j < Tour.HauteurTour Then
                                         myCurrentDoc.InsereBlock(myModele.GetRefLisse(aSize, False), PosX, -i, j, 0, -1, 0, NomModule, Selection)
                                         myCurrentDoc.RotateLastOnInsPt("Z", aRotate)
