@@ -392,9 +392,9 @@ Veuillez mettre à jour votre licence", MsgBoxStyle.Critical, "Erreur, l'element
         Block.TransparencyMethod = vdFigure.TransparencyMethodEnum.handleFigureTranspacency
         Block.Update()
         If Not IsNothing(pSelection) Then
-            pSelection.AddItem(DirectCast(Block, vdFigure))
+            pSelection.AddItem(Block)
         End If
-        myDoc.Model.Entities.AddItem(DirectCast(Block, vdFigure))
+        myDoc.Model.Entities.AddItem(Block)
         myDoc.Model.Entities.Update()
     End Sub
 
@@ -607,7 +607,7 @@ Veuillez mettre à jour votre licence", MsgBoxStyle.Critical, "Erreur, l'element
         End Select
         ' The dimension goes into the active layout, which is the model when OpenBibli has
         ' run. PurgeCote can therefore find it there.
-        myDoc.ActionLayout.Entities.AddItem(DirectCast(acDimension, vdFigure))
+        myDoc.ActionLayout.Entities.AddItem(acDimension)
         myDoc.ActionDrawFigure(acDimension)
         If Not IsNothing(pSelection) Then pSelection.Add(acDimension)
     End Sub

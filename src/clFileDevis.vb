@@ -121,11 +121,11 @@ Public Class clFileDevis
                         End Select
                         ParentForm.CurrentFacade.AfficheStructures()
                         myDocDessin.typeStructure = clDocDessin.eTypeStructure.Facade
-                    Case 2
+                    Case clDocDessin.eTypeStructure.EscalierLimons
                         ParentForm.InitTourLimon()
-                    Case 3
+                    Case clDocDessin.eTypeStructure.EscaliersAlu
                         ParentForm.InitTourAlu()
-                    Case 1
+                    Case clDocDessin.eTypeStructure.SafeAccess
                         TypeStructure = clDocDessin.eTypeStructure.SafeAccess
                         ParentForm.InitSafeAccess()
                     Case Else
@@ -183,7 +183,7 @@ Public Class clFileDevis
                 Case txtBufferToLower.StartsWith("<value:")
                     pCtrl.value = TxtBuffer.Substring(7, txtBufferToLower.Length - 8)
                 Case txtBufferToLower.StartsWith("<checkstate:")
-                    pCtrl.checkstate = CheckState(TxtBuffer.Substring(12, txtBufferToLower.Length - 13))
+                    pCtrl.checkstate = ParseCheckState(TxtBuffer.Substring(12, txtBufferToLower.Length - 13))
                 Case txtBufferToLower.StartsWith("<checked:")
                     pCtrl.checked = (TxtBuffer.Substring(9, txtBufferToLower.Length - 10) = "True")
                 Case txtBufferToLower.StartsWith("<selecteditem:")
@@ -195,12 +195,12 @@ Public Class clFileDevis
     ''' <summary>
     ''' Only "Checked" maps to 1 (Checked). Unchecked and Indeterminate both come back as 0.
     ''' </summary>
-    Private Function CheckState(ByVal ptxtReader As String) As CheckState
-        Select Case ptxtReader
+    Private Function ParseCheckState(ByVal pValeur As String) As CheckState
+        Select Case pValeur
             Case "Checked"
-                Return 1
+                Return CheckState.Checked
             Case Else
-                Return 0
+                Return CheckState.Unchecked
         End Select
     End Function
     Private Sub SaveDataGridView(ByVal pGrid As DataGridView)
@@ -289,26 +289,25 @@ Public Class clFileDevis
         Return pParent.Controls.Find(pTxtBuffer.Split(New Char() {"|"c})(1).Split(New Char() {":"c})(1).Replace(">", ""), True)
     End Function
     Private Sub ReadContainer(ByVal myContainer As Control)
-        Dim TxtBuffer As String, TxtBufferToLower As String
+        Dim TxtBuffer As String
         TxtBuffer = myReader.ReadLine
         Do Until TxtBuffer = $"</container:{myContainer.GetType.ToString}|name:{myContainer.Name}>"
-            TxtBufferToLower = TxtBuffer
             Select Case True
-                Case TxtBufferToLower.StartsWith("<container:")
+                Case TxtBuffer.StartsWith("<container:")
                     ' A container saved with an empty name is not entered. Its child lines are
                     ' then read at this level, and they still resolve because Find searches all
                     ' descendants.
                     If TxtBuffer.Split(New Char() {"|"c})(1).Split(New Char() {":"c})(1).Replace(">", "") <> "" Then ReadContainer(FindControl(myContainer, TxtBuffer)(0))
-                Case TxtBufferToLower.StartsWith("<System.Windows.Forms.ComboBox"), TxtBufferToLower.StartsWith("<System.Windows.Forms.CheckedListBox"), TxtBufferToLower.StartsWith("<System.Windows.Forms.CheckBox")
+                Case TxtBuffer.StartsWith("<System.Windows.Forms.ComboBox"), TxtBuffer.StartsWith("<System.Windows.Forms.CheckedListBox"), TxtBuffer.StartsWith("<System.Windows.Forms.CheckBox")
                     ReadCtrl(FindControl(myContainer, TxtBuffer)(0))
-                Case TxtBufferToLower.StartsWith("<System.Windows.Forms.TextBox"), TxtBufferToLower.StartsWith("<System.Windows.Forms.DateTimePicker"), TxtBufferToLower.StartsWith("<System.Windows.Forms.RadioButton")
+                Case TxtBuffer.StartsWith("<System.Windows.Forms.TextBox"), TxtBuffer.StartsWith("<System.Windows.Forms.DateTimePicker"), TxtBuffer.StartsWith("<System.Windows.Forms.RadioButton")
                     ReadCtrl(FindControl(myContainer, TxtBuffer)(0))
-                Case TxtBufferToLower.StartsWith("<System.Windows.Forms.DataGridView")
+                Case TxtBuffer.StartsWith("<System.Windows.Forms.DataGridView")
                     ReadDataGridView(FindControl(myContainer, TxtBuffer)(0))
 
                 ' The closing version line ends reading even when this container's own closing tag
                 ' was never reached.
-                Case TxtBufferToLower.StartsWith("</multidec|versionfichier:")
+                Case TxtBuffer.StartsWith("</multidec|versionfichier:")
                     Exit Do
             End Select
             TxtBuffer = myReader.ReadLine
