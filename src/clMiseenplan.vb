@@ -256,7 +256,7 @@ Public Class clMiseenplan
             .World2ViewMatrix = myMat
             ' From left to right the order is right view, face, left view, then the 3D view. The
             ' face sits on top of the top view, which rests on the title block line at y 40.
-            .Center = New gPoint(largPerspective + 10 + .Width / 2.0, 40 + hautPerspective + .Height / 2.0)
+            .Center = New gPoint(largPerspective + offsetBordure + .Width / 2.0, 40 + hautPerspective + .Height / 2.0)
             .ZoomExtents()
 
             If TypeStructure = clDocDessin.eTypeStructure.EscalierLimons Then
@@ -293,7 +293,7 @@ Public Class clMiseenplan
             .Label = "Vue de droite"
             myMat.SetToViewAngles(DegreesToRadians(0), DegreesToRadians(0), DegreesToRadians(0))
             .World2ViewMatrix = myMat
-            .Center = New gPoint(10 + vDroite.Width / 2.0, vFace.Center.y)
+            .Center = New gPoint(offsetBordure + vDroite.Width / 2.0, vFace.Center.y)
             .ZoomExtents()
             ' Copying the face's ViewSize keeps every elevation at the same drawing scale.
             ' ZoomExtents only sets the centre here.
@@ -316,7 +316,7 @@ Public Class clMiseenplan
             .Label = "Vue de gauche"
             myMat.SetToViewAngles(DegreesToRadians(180), DegreesToRadians(0), DegreesToRadians(0))
             .World2ViewMatrix = myMat
-            .Center = New gPoint(10 + vDroite.Width + vFace.Width + .Width / 2.0, vFace.Center.y)
+            .Center = New gPoint(offsetBordure + vDroite.Width + vFace.Width + .Width / 2.0, vFace.Center.y)
             .ZoomExtents()
             .ViewSize = vFace.ViewSize
 
