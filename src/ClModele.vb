@@ -218,7 +218,7 @@ Public Class ClModele
 
     End Property
     ''' <summary>
-    ''' Matches exact display strings. An unknown text shows a critical message box (16) and falls
+    ''' Matches exact display strings. An unknown text shows a critical message box and falls
     ''' back to MultiSYSTEM.
     ''' </summary>
     Public Sub SetModele(ByVal pModele As String)
@@ -233,7 +233,7 @@ Public Class ClModele
             Case "Multi-RETO à Embase (1/4 de tour + embase)"
                 Modele = eModele.MultiRETO_EMB
             Case Else
-                MsgBox("Modèle " & pModele & " inconnu !", 16 + 0, "Set Modele")
+                MsgBox("Modèle " & pModele & " inconnu !", MsgBoxStyle.Critical, "Set Modele")
                 Modele = eModele.MultiSYSTEM
         End Select
 

@@ -277,19 +277,19 @@ Public Class ucStructFacade : Inherits UserControl
 
     Public Function ValideStructure() As Boolean
         If Me.Longueur < 1 Then
-            MsgBox("La longueur de votre structure est incohérente. Veuillez corriger !", 48 + 0, "Valide " & vNom)
+            MsgBox("La longueur de votre structure est incohérente. Veuillez corriger !", MsgBoxStyle.Exclamation, "Valide " & vNom)
             Return False
         ElseIf Me.cbLongueurMaillePref.Text = "" Then
-            MsgBox("La longueur maille préférée n'est pas définie. Veuillez corriger !", 48 + 0, "Valide " & vNom)
+            MsgBox("La longueur maille préférée n'est pas définie. Veuillez corriger !", MsgBoxStyle.Exclamation, "Valide " & vNom)
             Return False
         ElseIf Me.txtNbreAcces.Text = "" Then
-            MsgBox("Le nombre d'accès n'est pas défini. Veuillez corriger !", 48 + 0, "Valide " & vNom)
+            MsgBox("Le nombre d'accès n'est pas défini. Veuillez corriger !", MsgBoxStyle.Exclamation, "Valide " & vNom)
             Return False
         ElseIf Me.cbLargeurMaille.Text = "" Then
-            MsgBox("La largeur de votre structure n'est pas définie. Veuillez corriger !", 48 + 0, "Valide " & vNom)
+            MsgBox("La largeur de votre structure n'est pas définie. Veuillez corriger !", MsgBoxStyle.Exclamation, "Valide " & vNom)
             Return False
         ElseIf Me.HauteurPlancher = 0 Then
-            MsgBox("La hauteur de votre dernier plancher n'est pas définie. Veuillez corriger !", 48 + 0, "Valide " & vNom)
+            MsgBox("La hauteur de votre dernier plancher n'est pas définie. Veuillez corriger !", MsgBoxStyle.Exclamation, "Valide " & vNom)
             Return False
         ElseIf Me.Nom <> "S1" And Me.myFacade.GetNiveau(0).Hauteur <> myStructure.S1.myFacade.GetNiveau(0).Hauteur Then
             MsgBox("Le premier plancher doit être à la même hauteur que la structure S1. Veuillez Corriger la hauteur de votre structure.", MsgBoxStyle.Exclamation, "Valide " & vNom)
@@ -426,7 +426,7 @@ Public Class ucStructFacade : Inherits UserControl
                     Dim nv As clNiveau = GridPlanchers.Rows(e.RowIndex)
                     nv.MajTypeConsole()
                 Else
-                    MsgBox("Les consoles ne sont possibles que pour les structures droites", 48 + 0, "Consoles")
+                    MsgBox("Les consoles ne sont possibles que pour les structures droites", MsgBoxStyle.Exclamation, "Consoles")
                     GridPlanchers.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = ""
                 End If
             Case "PareGravois"
