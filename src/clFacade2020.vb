@@ -116,9 +116,9 @@ Public Class clFacade2020
 	''' Linear search that returns Nothing when no module matches the bay and level.
 	''' </summary>
 	Private Function GetModuleMaille(pIndexMaille As Integer, pIndexNiveau As Integer) As clModuleMaille
-		For Each module2 As clModuleMaille In ModulesMailles
-			If module2.Niveau.Index = pIndexNiveau And module2.Maille.Index = pIndexMaille Then
-				Return module2
+		For Each oModule As clModuleMaille In ModulesMailles
+			If oModule.Niveau.Index = pIndexNiveau And oModule.Maille.Index = pIndexMaille Then
+				Return oModule
 			End If
 		Next
 		Return Nothing
@@ -138,8 +138,8 @@ Public Class clFacade2020
 
 	Public Sub Selectionne()
 		Selection.RemoveAll()
-		For Each Module2 In ModulesMailles
-			Module2.Selectionne(Selection)
+		For Each oModule In ModulesMailles
+			oModule.Selectionne(Selection)
 		Next
 
 		For Each oJonction As clJonction In Jonctions

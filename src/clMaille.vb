@@ -45,8 +45,8 @@ Public Class clMaille
         Next
     End Sub
 
-    Public Sub New(ByRef pFacade As ucStructFacade, pRow As DataGridViewRow)
-        vFacade = pFacade.myFacade
+    Public Sub New(ByRef pStructureFacade As ucStructFacade, pRow As DataGridViewRow)
+        vFacade = pStructureFacade.myFacade
         Me.CreateCells(vFacade.GetStructureFacade.GridLongMailles)
         CreateCellsInstance()
         For i As Integer = 0 To Cells.Count - 1

@@ -355,34 +355,34 @@ Friend Class clModuleMaille
     Private Sub AjoutePlateaux()
 
         Dim Largeur As Double = Me.Facade.GetStructureFacade.Largeur
-        Dim Hauteur As Double = 0
+        Dim LargeurPlateau As Double = 0
         ' plateaux ---------------------------------------------------------------------------------------
         If Me.Maille.TypeMaille = clMaille.eTypeMaille.Travail And Me.Niveau.TypeNiveau = clNiveau.eTypeNiveau.Complet _
         Or Maille.TypeMaille = clMaille.eTypeMaille.Accès And Me.Niveau.PosZ = 0 And vNiveau.Hauteur >= 2 _
         Or Niveau.TypeNiveau = clNiveau.eTypeNiveau.Complet And Me.Niveau.PosZ < 2 And vNiveau.Hauteur >= 2 Then
 
-            ' Hauteur starts at 0 and is read after the call, so the plank width comes back from
+            ' LargeurPlateau starts at 0 and is read after the call, so the width comes back from
             ' GetRefPlateau. Each plank is laid from the outer face inward, and Largeur shrinks by
             ' that width.
-            Me.InsertElement(myModele.GetRefPlateau(Me.Maille.Longueur, Largeur, Hauteur), MyBase.PosX, MyBase.PosY - Largeur, MyBase.PosZ, 0, -1, 0, "PL1" + Format(Me.vMaille.Index, "000") + Format(Me.vNiveau.IndexNiveau, "000"))
-            Largeur -= Hauteur
+            Me.InsertElement(myModele.GetRefPlateau(Me.Maille.Longueur, Largeur, LargeurPlateau), MyBase.PosX, MyBase.PosY - Largeur, MyBase.PosZ, 0, -1, 0, "PL1" + Format(Me.vMaille.Index, "000") + Format(Me.vNiveau.IndexNiveau, "000"))
+            Largeur -= LargeurPlateau
 
             ' A first plank wider than 0.31 is shifted by its own width plus 0.05 along Y.
-            If Hauteur > 0.31 Then
-                myDoc.MoveLastElement(0, 0, 0, 0, Hauteur + 0.05, 0)
+            If LargeurPlateau > 0.31 Then
+                myDoc.MoveLastElement(0, 0, 0, 0, LargeurPlateau + 0.05, 0)
             End If
 
             ' This loop ends only if GetRefPlateau hands back a positive plank width through
-            ' Hauteur. Filling stops once 0.198 or less of the width is left. For example, a 0.73
+            ' LargeurPlateau. Filling stops once 0.198 or less is left. For example, a 0.73
             ' width with 0.32 planks leaves 0.41, then 0.09, and no further plank is placed.
             Do Until Largeur <= 0.198
-                Me.InsertElement(myModele.GetRefPlateau(Me.Maille.Longueur, Largeur, Hauteur), MyBase.PosX, MyBase.PosY - Largeur, MyBase.PosZ, 0, -1, 0, "PL1" + Format(Me.vMaille.Index, "000") + Format(Me.vNiveau.IndexNiveau, "000"))
-                Largeur -= Hauteur
+                Me.InsertElement(myModele.GetRefPlateau(Me.Maille.Longueur, Largeur, LargeurPlateau), MyBase.PosX, MyBase.PosY - Largeur, MyBase.PosZ, 0, -1, 0, "PL1" + Format(Me.vMaille.Index, "000") + Format(Me.vNiveau.IndexNiveau, "000"))
+                Largeur -= LargeurPlateau
             Loop
 
         ElseIf Me.Maille.TypeMaille = clMaille.eTypeMaille.Accès And MyBase.PosZ >= 2 Then
 
-            MyBase.InsertElement(Me.myModele.GetRefPlateauAcces(Me.Maille.Longueur, Largeur, Hauteur), MyBase.PosX, MyBase.PosY - Largeur, MyBase.PosZ, 0, -1, 0, "PA1" + Format(Me.vMaille.Index, "000") + Format(Me.vNiveau.IndexNiveau, "000"))
+            MyBase.InsertElement(Me.myModele.GetRefPlateauAcces(Me.Maille.Longueur, Largeur, LargeurPlateau), MyBase.PosX, MyBase.PosY - Largeur, MyBase.PosZ, 0, -1, 0, "PA1" + Format(Me.vMaille.Index, "000") + Format(Me.vNiveau.IndexNiveau, "000"))
 
             ' On odd level indexes the deck is mirrored about the bay's midpoint, so consecutive
             ' levels alternate sides.
@@ -390,12 +390,12 @@ Friend Class clModuleMaille
                 MyBase.myDoc.MirrorLastElement(MyBase.PosX + Me.Maille.Longueur / 2, MyBase.PosY, MyBase.PosZ, "Y", "no", MyBase.Selection)
             End If
 
-            MyBase.myDoc.MoveLastElement(0, 0, 0, 0, Hauteur + 0.05, 0)
-            Largeur -= Hauteur
+            MyBase.myDoc.MoveLastElement(0, 0, 0, 0, LargeurPlateau + 0.05, 0)
+            Largeur -= LargeurPlateau
 
             ' A ladder plank is added only on bays of 2 or less whose access deck is at least 0.6
             ' wide.
-            If Me.Maille.Longueur <= 2 And Hauteur >= 0.6 Then
+            If Me.Maille.Longueur <= 2 And LargeurPlateau >= 0.6 Then
                 MyBase.InsertElement("HMPLALECHELLE", MyBase.PosX, MyBase.PosY - Largeur, MyBase.PosZ, 0, -1, 0, "PA1" + Format(Me.vMaille.Index, "000") + Format(Me.vNiveau.IndexNiveau, "000"))
                 If Me.Niveau.IndexNiveau Mod 2 <> 0 Then
                     MyBase.myDoc.MirrorLastElement(MyBase.PosX + Me.Maille.Longueur / 2, MyBase.PosY, MyBase.PosZ, "Y", "no", MyBase.Selection)
@@ -403,8 +403,8 @@ Friend Class clModuleMaille
             End If
 
             Do Until Largeur <= 0.198
-                Me.InsertElement(Me.myModele.GetRefPlateau(Me.Maille.Longueur, Largeur, Hauteur), MyBase.PosX, MyBase.PosY - Largeur, MyBase.PosZ, 0, -1, 0, "PL1" + Format(Me.vMaille.Index, "000") + Format(Me.vNiveau.IndexNiveau, "000"))
-                Largeur -= Hauteur
+                Me.InsertElement(Me.myModele.GetRefPlateau(Me.Maille.Longueur, Largeur, LargeurPlateau), MyBase.PosX, MyBase.PosY - Largeur, MyBase.PosZ, 0, -1, 0, "PL1" + Format(Me.vMaille.Index, "000") + Format(Me.vNiveau.IndexNiveau, "000"))
+                Largeur -= LargeurPlateau
             Loop
 
         End If

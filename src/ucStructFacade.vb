@@ -93,13 +93,13 @@ Public Class ucStructFacade : Inherits UserControl
         With myStructure
             Select Case .GetModeleHM
                 Case ClModele.eModele.MultiRETO, ClModele.eModele.MultiRETO_EMB
-                    Dim cbCell As DataGridViewComboBoxColumn = GridPlanchers.Columns("Console")
-                    cbCell.Items.Clear()
-                    cbCell.Items.AddRange(.DefautValues.ListeConsolesMR)
+                    Dim colConsole As DataGridViewComboBoxColumn = GridPlanchers.Columns("Console")
+                    colConsole.Items.Clear()
+                    colConsole.Items.AddRange(.DefautValues.ListeConsolesMR)
                 Case ClModele.eModele.MultiSYSTEM, ClModele.eModele.MultiFACADE
-                    Dim cbCell As DataGridViewComboBoxColumn = GridPlanchers.Columns("Console")
-                    cbCell.Items.Clear()
-                    cbCell.Items.AddRange(.DefautValues.ListeConsolesMS)
+                    Dim colConsole As DataGridViewComboBoxColumn = GridPlanchers.Columns("Console")
+                    colConsole.Items.Clear()
+                    colConsole.Items.AddRange(.DefautValues.ListeConsolesMS)
                 Case Else
             End Select
         End With
@@ -132,12 +132,12 @@ Public Class ucStructFacade : Inherits UserControl
         Get
             ' "0m75" becomes "00.75", which is 0.75. Empty text becomes "0", which is 0; the first
             ' item is then selected and read again, so this getter can change the selection.
-            Dim pDouble As Double = CDbl("0" & Me.cbLargeurMaille.Text.Replace(",", ".").Replace("m", "."))
-            If pDouble = 0 Then
+            Dim lLargeur As Double = CDbl("0" & Me.cbLargeurMaille.Text.Replace(",", ".").Replace("m", "."))
+            If lLargeur = 0 Then
                 Me.cbLargeurMaille.SelectedIndex = 0
-                pDouble = CDbl("0" & Me.cbLargeurMaille.Text.Replace(",", ".").Replace("m", "."))
+                lLargeur = CDbl("0" & Me.cbLargeurMaille.Text.Replace(",", ".").Replace("m", "."))
             End If
-            Return pDouble
+            Return lLargeur
         End Get
 
         Set(value As Double)
@@ -158,12 +158,12 @@ Public Class ucStructFacade : Inherits UserControl
     Public Property LongueurPref As Double
         Get
             ' An empty or zero entry falls back to the last item of the list.
-            Dim pDouble As Double = CDbl("0" & Me.cbLongueurMaillePref.Text.Replace(",", ".").Replace("m", "."))
-            If pDouble = 0 Then
+            Dim lLongueurPref As Double = CDbl("0" & Me.cbLongueurMaillePref.Text.Replace(",", ".").Replace("m", "."))
+            If lLongueurPref = 0 Then
                 Me.cbLongueurMaillePref.SelectedIndex = Me.cbLongueurMaillePref.Items.Count - 1
-                pDouble = CDbl("0" & Me.cbLongueurMaillePref.Text.Replace(",", ".").Replace("m", "."))
+                lLongueurPref = CDbl("0" & Me.cbLongueurMaillePref.Text.Replace(",", ".").Replace("m", "."))
             End If
-            Return pDouble
+            Return lLongueurPref
         End Get
         Set(value As Double)
             ' Zero, negative or unlisted values leave the current selection unchanged.
