@@ -95,23 +95,23 @@ Public Class clConsole
                 ' Two passes, one rail at 0.5 and one at 1 above PosZ.
                 For ipas As Double = 0.5 To 1 Step 0.5
                     If vConsole.Largeur > 0 Then
-                        myDoc.InsereBlock(myModele.GetRefLisse(vConsole.Largeur, False), pPosX, PosY, PosZ + ipas, 0, -1, 0, "LAC" & CInt(vNiveau.IndexNiveau).ToString("000"), Selection, Nothing)
+                        myDoc.InsereBlock(myModele.GetRefLisse(vConsole.Largeur, False), pPosX, PosY, PosZ + ipas, 0, -1, 0, "LAC" & vNiveau.IndexNiveau.ToString("000"), Selection, Nothing)
                         myDoc.RotateLastElement(pPosX, PosY, PosZ + ipas, "Z", 90)
                     End If
                 Next
             Case ClModele.eTypeGC.MDS2
-                myDoc.InsereBlock(myModele.GetRefGC(myModele.TypeABOUT, vConsole.Largeur), pPosX, PosY, PosZ, 0, -1, 0, "GCE" & CInt(vNiveau.IndexNiveau).ToString("000"), Selection, Nothing)
+                myDoc.InsereBlock(myModele.GetRefGC(myModele.TypeABOUT, vConsole.Largeur), pPosX, PosY, PosZ, 0, -1, 0, "GCE" & vNiveau.IndexNiveau.ToString("000"), Selection, Nothing)
                 myDoc.RotateLastElement(pPosX, PosY, PosZ, "Z", 90)
                 ' A right-end guard is mirrored across the line at half the bracket width.
                 If pAboutDroit Then myDoc.MirrorLastElement(pPosX, PosY + vConsole.Largeur / 2, PosZ, "Y", pMirrorY, Selection)
             Case ClModele.eTypeGC.About
-                myDoc.InsereBlock(myModele.GetRefGCA(myModele.TypeABOUT, vConsole.Largeur), pPosX, PosY, PosZ + 1, 0, -1, 0, "GCE" & CInt(vNiveau.IndexNiveau).ToString("000"), Selection, Nothing)
+                myDoc.InsereBlock(myModele.GetRefGCA(myModele.TypeABOUT, vConsole.Largeur), pPosX, PosY, PosZ + 1, 0, -1, 0, "GCE" & vNiveau.IndexNiveau.ToString("000"), Selection, Nothing)
                 myDoc.RotateLastElement(pPosX, PosY, PosZ + 1, "Z", 90)
         End Select
 
         'Placement plinthe
         If vTypePlinthe <> ClModele.eTypePlinthe.SANS Then
-            myDoc.InsereBlock(myModele.GetRefPlinthe(vTypePlinthe, vConsole.Largeur), pPosX, PosY, PosZ, 0, -1, 0, "PLIA" & CInt(vNiveau.IndexNiveau).ToString("000"), Selection, Nothing)
+            myDoc.InsereBlock(myModele.GetRefPlinthe(vTypePlinthe, vConsole.Largeur), pPosX, PosY, PosZ, 0, -1, 0, "PLIA" & vNiveau.IndexNiveau.ToString("000"), Selection, Nothing)
             myDoc.RotateLastElement(pPosX, PosY, PosZ, "Z", 90)
         End If
     End Sub

@@ -74,10 +74,10 @@ Friend Class clModuleMaille
             Me.AjouteSecuExt()
             Me.AjouteSecuInt(retrait)
             ' Explicit end flags take priority. Without them, an access bay on a level whose type
-            ' is not 0 gets end pieces on both sides.
+            ' is not Complet gets end pieces on both sides.
             If pAboutGauche Or pAboutDroit Then
                 Me.AjouteAbout(pAboutGauche, pAboutDroit)
-            ElseIf Maille.TypeMaille = clMaille.eTypeMaille.Accès And Niveau.TypeNiveau <> 0 Then
+            ElseIf Maille.TypeMaille = clMaille.eTypeMaille.Accès And Niveau.TypeNiveau <> clNiveau.eTypeNiveau.Complet Then
                 AjouteAbout(True, True)
             End If
         Else
@@ -257,18 +257,16 @@ Friend Class clModuleMaille
                 ' Frame guards are inserted from the bay's right end, facing +Y.
                 Me.InsertElement(Me.myModele.GetRefGC(Me.myModele.TypeGCEXT, Me.vMaille.Longueur), MyBase.PosX + Me.Maille.Longueur, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur, MyBase.PosZ, 0, 1, 0,
                                      "GCE" & Format(Me.vMaille.Index, "000") & Format(Me.vNiveau.IndexNiveau, "000"))
-                Dim refLissesecu As String
 
                 If Me.vMaille.TypeMaille = clMaille.eTypeMaille.Accès And Me.Niveau.PosZ < Me.Facade.GetStructureFacade.HauteurPlancher Then
-                    refLissesecu = Me.myModele.GetRefLisseSecu(Me.vMaille.Longueur, Me.myModele.TypeGCEXT)
-                    Me.InsertElement(refLissesecu, MyBase.PosX, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur, MyBase.PosZ + 1.5, 0, -1, 0, "LI4" & Format(Me.vMaille.Index, "000") & Format(Me.vNiveau.IndexNiveau, "000"))
+                    Me.InsertElement(Me.myModele.GetRefLisseSecu(Me.vMaille.Longueur, Me.myModele.TypeGCEXT), MyBase.PosX, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur, MyBase.PosZ + 1.5, 0, -1, 0, "LI4" & Format(Me.vMaille.Index, "000") & Format(Me.vNiveau.IndexNiveau, "000"))
                 End If
 
         End Select
 
         'Plinthe EXT 
 
-        If Not (Me.Maille.Longueur < 1.5 And MyBase.myModele.TypeGCEXT = ClModele.eTypeGC.MDS2) And Not (Me.Maille.TypeMaille = clMaille.eTypeMaille.Travail And Me.Niveau.TypeNiveau <> 0) Then
+        If Not (Me.Maille.Longueur < 1.5 And MyBase.myModele.TypeGCEXT = ClModele.eTypeGC.MDS2) And Not (Me.Maille.TypeMaille = clMaille.eTypeMaille.Travail And Me.Niveau.TypeNiveau <> clNiveau.eTypeNiveau.Complet) Then
             Me.InsertElement(Me.myModele.GetRefPlinthe(Me.myModele.TypePlintheExt, Me.vMaille.Longueur), MyBase.PosX, MyBase.PosY - Me.Facade.GetStructureFacade.Largeur, MyBase.PosZ, 0, -1, 0, "LE1" & Format(Me.vMaille.Index, "000") & Format(Me.vNiveau.IndexNiveau, "000"))
         End If
 
