@@ -57,18 +57,18 @@ Partial Public Class frmParam
         CurrentDocument.myDoc.Redraw(True)
     End Sub
 
-    Private Sub ToolStripMenuVueFace_Click(sender As Object, e As EventArgs) Handles FaceToolStripMenuItem.Click
+    Private Sub FaceToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FaceToolStripMenuItem.Click
         ' The view angles are passed in degrees. Face looks from 270, side from 180, and the top
         ' view tilts 90 on the second angle.
         VueModele(270, 0, 0, CurrentDocument.myDoc)
 
     End Sub
 
-    Private Sub ToolStripMenuVueCote_Click(sender As Object, e As EventArgs) Handles CôtéToolStripMenuItem.Click
+    Private Sub CôtéToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CôtéToolStripMenuItem.Click
         VueModele(180, 0, 0, CurrentDocument.myDoc)
 
     End Sub
-    Private Sub ToolStripMenuVueDessus_Click(sender As Object, e As EventArgs) Handles DessusToolStripMenuItem.Click
+    Private Sub DessusToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DessusToolStripMenuItem.Click
         VueModele(0, 90, 0, CurrentDocument.myDoc)
 
     End Sub
@@ -94,7 +94,7 @@ Partial Public Class frmParam
         VueModele(45, 45, 0, CurrentDocument.myDoc)
     End Sub
 
-    Private Sub ToolStripMenuVueInit_Click(sender As Object, e As EventArgs) Handles DInitialeToolStripMenuItem.Click
+    Private Sub DInitialeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DInitialeToolStripMenuItem.Click
         SetVueInitiale3D()
 
     End Sub
@@ -113,7 +113,7 @@ Partial Public Class frmParam
         FrmPoutre.Show()
     End Sub
 
-    Private Sub ToolStripMenuModExporter_Click(sender As Object, e As EventArgs) Handles ExporterModeleToolStripMenuItem.Click
+    Private Sub ExporterModeleToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExporterModeleToolStripMenuItem.Click
         Dim DossierSauve As String = ""
         Dim NomFichier As String = CurrentDocument.myDoc.GetSaveFileNameDlg(CurrentDocument.myDoc.FileName, DossierSauve)
         If Not NomFichier = "" Then
@@ -125,7 +125,7 @@ Partial Public Class frmParam
 
 #Region "btn EssaiSafeAccess"
 
-    Private Sub btnEssaiSafeAccess_Click_2(sender As Object, e As EventArgs) Handles btnEssaiSafeAccess.Click
+    Private Sub btnEssaiSafeAccess_Click(sender As Object, e As EventArgs) Handles btnEssaiSafeAccess.Click
         TypeStructure = clDocDessin.eTypeStructure.SafeAccess
         Cursor = Cursors.WaitCursor
         Try
@@ -205,7 +205,7 @@ Partial Public Class frmParam
         End Try
         Cursor = Cursors.Default
     End Sub
-    Private Sub TextBoxHauteur_LostFocus(sender As Object, e As EventArgs) Handles TxtHauteuresca.LostFocus
+    Private Sub TxtHauteuresca_LostFocus(sender As Object, e As EventArgs) Handles TxtHauteuresca.LostFocus
         Select Case cbConfigTourEsca.SelectedIndex
             Case 1
                 ' With alternating 1 m and 2 m stages, only heights whose remainder mod 3 is 0 or
@@ -494,7 +494,7 @@ Partial Public Class frmParam
         End If
     End Sub
 
-    Private Sub ImporterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImporterToolStripMenuItem1.Click
+    Private Sub ImporterToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ImporterToolStripMenuItem1.Click
 
 
         If MsgBox("Importer vos références d'articles dans la bibliothèque." & vbCrLf &
@@ -519,7 +519,7 @@ Partial Public Class frmParam
         End If
     End Sub
 
-    Private Sub EffacerToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EffacerToolStripMenuItem1.Click
+    Private Sub EffacerToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles EffacerToolStripMenuItem1.Click
         If MsgBox("Détruire toutes les références client de la base de données MultiDEC ?", MsgBoxStyle.OkCancel + MsgBoxStyle.Question, "Import Ref Client") = MsgBoxResult.Ok Then
             ' Yes saves the deletion to the database. No clears the references for this session
             ' only.
@@ -551,7 +551,7 @@ Partial Public Class frmParam
         End If
     End Sub
 
-    Private Sub ExporterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExporterToolStripMenuItem1.Click
+    Private Sub ExporterToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ExporterToolStripMenuItem1.Click
         Using SavefrmCSV = New frmSaveCSV(MultiDECDataSet)
             SavefrmCSV.ShowDialog()
         End Using

@@ -12,7 +12,7 @@ Imports System.IO
 Partial Public Class frmParam
     Inherits System.Windows.Forms.Form
 
-    Private Sub Form2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmParam_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim result As Microsoft.VisualBasic.MsgBoxResult
 
 
@@ -126,7 +126,7 @@ retry:
 
     End Sub
 
-    Private Sub NouveauToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NouveauToolStripMenuItem1.Click
+    Private Sub NouveauToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles NouveauToolStripMenuItem1.Click
         NouveauDevis()
         CacheTab("TabStructure")
         CacheTab("TabDecompte")
@@ -151,7 +151,7 @@ retry:
         End If
     End Sub
 
-    Private Sub EnregistrerToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EnregistrerToolStripMenuItem1.Click
+    Private Sub EnregistrerToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles EnregistrerToolStripMenuItem1.Click
 
         ' An empty FileName means the quote has never been saved, so Save falls back to Save As.
         If Me.FileName = "" Then
@@ -161,11 +161,11 @@ retry:
         End If
     End Sub
 
-    Private Sub EnregistrersousToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EnregistrersousToolStripMenuItem1.Click
+    Private Sub EnregistrersousToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles EnregistrersousToolStripMenuItem1.Click
         SaveDevisAs()
     End Sub
 
-    Private Sub OuvrirToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OuvrirToolStripMenuItem1.Click
+    Private Sub OuvrirToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles OuvrirToolStripMenuItem1.Click
         Using o = New OpenFileDialog()
             o.Title = "Ouvrir le devis"
             o.Filter = "Fichier MultiDEC (*.mdc)|*.mdc|Tous les fichiers (*.*)|*.*"
@@ -189,14 +189,14 @@ retry:
         End If
     End Sub
 
-    Private Sub MiseÀJourBibliothèqueToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InstallerToolStripMenuItem.Click
+    Private Sub InstallerToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InstallerToolStripMenuItem.Click
         If MajBibli() Then
             MsgBox("Vous devez quitter et rouvrir MultiDEC pour que la nouvelle bibliothèque soit chargée.", vbInformation + vbOKOnly, "MàJ Bibliothèque")
         End If
 
     End Sub
 
-    Private Sub ÀproposdeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ÀproposdeToolStripMenuItem1.Click
+    Private Sub ÀproposdeToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ÀproposdeToolStripMenuItem1.Click
         AboutBox1.ShowDialog(Me)
     End Sub
 
@@ -212,7 +212,7 @@ retry:
         Me.CurrentDocument.NumEtude = Me.txtRefDecompte.Text
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles btnNumAuto.Click
+    Private Sub btnNumAuto_Click(sender As Object, e As EventArgs) Handles btnNumAuto.Click
         NumEtudeAuto()
     End Sub
 
@@ -220,16 +220,16 @@ retry:
         Me.CurrentDocument.DateEtude = Me.DateTimePicker1.Value
     End Sub
 
-    Private Sub ParDéfautToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ParamètresParDéfautToolStripMenuItem.Click
+    Private Sub ParamètresParDéfautToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ParamètresParDéfautToolStripMenuItem.Click
         FrmDefaut.Show()
 
     End Sub
 
-    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles btnDecompte.Click
+    Private Sub btnDecompte_Click(sender As Object, e As EventArgs) Handles btnDecompte.Click
         Decompte()
     End Sub
 
-    Private Sub btnExportExcel_Click_1(sender As Object, e As EventArgs) Handles btnExportExcel.Click
+    Private Sub btnExportExcel_Click(sender As Object, e As EventArgs) Handles btnExportExcel.Click
         Me.Cursor = Cursors.WaitCursor
         ExportExcel(myDefault.txtModeleXLS.Text)
         Me.Cursor = Cursors.Default

@@ -183,7 +183,7 @@ Partial Public Class frmParam
         End If
     End Sub
 
-    Private Sub tabDecompte_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tabDecompte.Enter
+    Private Sub tabDecompte_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tabDecompte.Enter
 
     End Sub
 

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Le vrai démarrage du programme (My.Application : écran d'accueil, puis frmParam et tout son
-''' Form2_Load, contrôle de licence compris) dans un processus enfant, pour les chemins qui finissent
+''' frmParam_Load, contrôle de licence compris) dans un processus enfant, pour les chemins qui finissent
 ''' par End. L'enfant (tests/Enfant) répond aux boîtes comme Ui.Repondre, dans l'ordre donné
 ''' ("frmMAJ" attend la fenêtre de mise à jour, voir MiseAJourTests.AttendMAJ ; "clic:Nom" clique
 ''' le bouton Nom du formulaire modal, qui peut ouvrir une autre boîte), et laisse à sa sortie les

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Le programme tel que frmParam le joint, démarré derrière le contrôle de licence : la
 ''' bibliothèque est posée dans le dossier lib temporaire comme DecryptLib la laisse, puis la
-''' suite de Form2_Load s'exécute.
+''' suite de frmParam_Load s'exécute.
 ''' </summary>
 Public Module Programme
 
@@ -34,7 +34,7 @@ Public Module Programme
                    OptionRegionales.DecimalSeparator = "."
                    Dim f = Form
                    ' La fenêtre s'affiche sans son Load, que la licence arrêterait ; ses étapes suivent.
-                   Dim load = f.GetType().GetMethod("Form2_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                   Dim load = f.GetType().GetMethod("frmParam_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                    RemoveHandler f.Load, CType([Delegate].CreateDelegate(GetType(EventHandler), f, load), EventHandler)
                    f.Show()
                    Appelle(f, "EffaceTmpLib")
