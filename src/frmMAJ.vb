@@ -92,7 +92,7 @@ Public Class frmMAJ
     Private Sub client_ProgressChanged(ByVal sender As Object, ByVal e As DownloadProgressChangedEventArgs) Handles myWebClient.DownloadProgressChanged
         Try
             If e.TotalBytesToReceive > 0 Then
-                Dim progression As Double = (100 * CLng(e.BytesReceived)) / CLng(e.TotalBytesToReceive)
+                Dim progression As Double = (100 * e.BytesReceived) / e.TotalBytesToReceive
                 Me.ProgressBar1.Value = Integer.Parse(Math.Truncate(progression).ToString())
             End If
         Catch ex As Exception

@@ -207,7 +207,7 @@ Partial Public Class frmParam
     End Sub
     Private Sub TxtHauteuresca_LostFocus(sender As Object, e As EventArgs) Handles TxtHauteuresca.LostFocus
         Select Case cbConfigTourEsca.SelectedIndex
-            Case 1
+            Case clTESCALU.eTypeTour.Niveaux_1m_2m
                 ' With alternating 1 m and 2 m stages, only heights whose remainder mod 3 is 0 or
                 ' 1 can be reached. For example 4 is accepted and 5 (5 mod 3 = 2) is rejected.
                 ' Empty text, or text that is not a number, reads as 0 and passes.
@@ -293,7 +293,7 @@ Partial Public Class frmParam
 
     Private Sub TxtHauteurLimon_Leave(sender As Object, e As EventArgs) Handles TxtHauteurLimon.Leave
         Select Case CbConfigTourLimon.SelectedIndex
-            Case 1
+            Case clTESCALU.eTypeTour.Niveaux_1m_2m
                 ' With 3 m stages, heights 2, 5, 8, 11… are rejected, since (h − 2) mod 3 = 0. For
                 ' example 3, 4 and 6 pass. Empty or non-numeric text gives −2 and is not rejected.
                 If (Val(TxtHauteurLimon.Text) - 2) Mod 3 = 0 Or TxtHauteurLimon.Text = "5" Then

@@ -89,7 +89,7 @@ Partial Public Class frmParam
                     SavePath &= "\" & sPath
                 End If
             Next
-            SavePath = SavePath.ToString.Substring(1)
+            SavePath = SavePath.Substring(1)
         ElseIf SavePath = "" Then
             SavePath = myDefault.DevisFolder & "\" & FileName
         End If

@@ -71,7 +71,7 @@ Partial Public Class frmParam
         Else
             ' Tower type index 1 rejects heights whose remainder by 3 is 2: 8 fails, while 9 and
             ' 10 pass. IsNumeric has already run, so the text converts as typed, as " 12" giving 12.
-            If ((cbConfigTourEsca.SelectedIndex = 1) And (((CInt(Me.TxtHauteuresca.Text)) Mod 3) = 2)) Then
+            If ((cbConfigTourEsca.SelectedIndex = clTESCALU.eTypeTour.Niveaux_1m_2m) And (((CInt(Me.TxtHauteuresca.Text)) Mod 3) = 2)) Then
                 MsgBox("Votre hauteur de tour est incohérente pour le type choisi.", vbExclamation + vbOKOnly, "Tour Escalier Alu")
                 Exit Sub
             End If
@@ -130,7 +130,7 @@ Partial Public Class frmParam
         If IsNumeric(TxtHauteurLimon.Text) Then
             ' The start choice is shown for an odd height or for config index 1. A height of 7
             ' shows it, and so does 6 with index 1. Non-numeric text hides it.
-            Me.ChoixDepart.Visible = (CInt(TxtHauteurLimon.Text) Mod 2 <> 0) Or (Me.CbConfigTourLimon.SelectedIndex = 1)
+            Me.ChoixDepart.Visible = (CInt(TxtHauteurLimon.Text) Mod 2 <> 0) Or (Me.CbConfigTourLimon.SelectedIndex = clTESCALU.eTypeTour.Niveaux_1m_2m)
         Else
             Me.ChoixDepart.Visible = False
         End If
