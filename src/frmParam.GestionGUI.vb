@@ -28,10 +28,10 @@ Partial Public Class frmParam
 
     Private Sub btnUncheckedDetail_Click(sender As Object, e As EventArgs) Handles btnUncheckedDetail.Click
         SimulationCheckbox(sender)
-        For Each Limon In SafeAccess
+        For Each sa In SafeAccess
             ' SimulationCheckbox runs first so ImageIndex already holds the toggled state. Index 0
             ' means checked, and every item in SafeAccess gets that value.
-            Limon.DecompteDetail = btnUncheckedDetail.ImageIndex = 0
+            sa.DecompteDetail = btnUncheckedDetail.ImageIndex = 0
         Next
     End Sub
 
