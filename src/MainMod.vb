@@ -88,7 +88,7 @@ Module MainMod
         Return IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "MultiDEC", "multidec.dat")
     End Function
 
-    ''' <summary>Dossier temporaire où la bibliothèque est déchiffrée (vidé au démarrage par Form2_Load).</summary>
+    ''' <summary>Dossier temporaire où la bibliothèque est déchiffrée (vidé au démarrage par frmParam_Load).</summary>
     Private Function DossierLib() As String
         Return IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "lib")
     End Function

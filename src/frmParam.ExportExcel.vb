@@ -31,7 +31,7 @@ Partial Public Class frmParam
             ' template file itself is left unchanged.
             xlWB = AppXl.Workbooks.Add(Fichier)
         Catch ex As Exception
-            MsgBox("Le fichier modèle de devis " & Fichier & " est introuvable.", vbCritical + vbOKOnly, "Export Excel")
+            MsgBox("Le fichier modèle de devis " & Fichier & " est introuvable.", MsgBoxStyle.Critical, "Export Excel")
             Exit Sub
         End Try
         'Suppression des onglets non utiles
