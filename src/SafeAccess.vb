@@ -42,7 +42,7 @@ Module SafeAccessModele
                 s = "HMPLIM250AX"
             Case 6, 12, 13
                 s = "HMPLIM300AX"
-            Case CSng("8")
+            Case 8
                 s = "HMPLIM070AX"
 
         End Select
