@@ -90,7 +90,6 @@ Public Class clMaille
             Return Cells(0).Value.ToString.Replace("m", ".")
         End Get
         Set(value As Double)
-            Dim nCell As DataGridViewComboBoxCell = Cells(0)
             Cells(0).Value = value.ToString("0.00").Replace(".", "m")
         End Set
     End Property
