@@ -229,13 +229,13 @@ Partial Public Class frmParam
     End Sub
 
     Private Sub FaceToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles FaceToolStripMenuItem.Click
-        ' Angles are in degrees: 270° around X for the front view, 0 for the side view, and (0,
+        ' Angles are in degrees: 270° around X for the front view, 180 for the side view, and (0,
         ' 90, 0) for the top view.
         VueModele(270.0#, 0, 0, CurrentDocument.myDoc)
     End Sub
 
     Private Sub CôtéToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles CôtéToolStripMenuItem.Click
-        VueModele(0.0#, 0, 0, CurrentDocument.myDoc)
+        VueModele(180.0#, 0, 0, CurrentDocument.myDoc)
     End Sub
 
     Sub VueModele(ByVal X As Double, ByVal Y As Double, ByVal Z As Double, ByRef Doc As VectorDraw.Professional.vdObjects.vdDocument)
